@@ -1,0 +1,2 @@
+Namespace SQLHelper
+End Namespace

@@ -1,0 +1,2 @@
+Namespace ADM.Worktable
+End Namespace
