@@ -1,0 +1,37 @@
+-- The ERP's database for PostgreSQL: only the tables, columns, views and functions the code uses.
+-- Running it again starts the database afresh.
+DROP SCHEMA IF EXISTS public CASCADE;
+CREATE SCHEMA public;
+
+-- T-SQL joins strings with +.
+CREATE FUNCTION text_concat(a text, b text) RETURNS text AS 'SELECT a || b' LANGUAGE sql IMMUTABLE;
+CREATE OPERATOR + (LEFTARG = text, RIGHTARG = text, FUNCTION = text_concat);
+
+-- Named queries that SqlComClass.MessageSqlDataTable runs: @p0, @p1, ... are the values passed,
+-- as parameters; {0}, {1}, ... are the same values as SQL text (filters).
+CREATE TABLE SysMessageSql (SqlName varchar(50) PRIMARY KEY, SqlText text NOT NULL);
+
+-- The operation log that CommonDAO.InsertLogData writes.
+CREATE TABLE SysLog (LogID serial PRIMARY KEY, FieldValue text, FunCode varchar(30), OperCode varchar(20),
+    OperResult varchar(20), LogTime timestamp);
+
+-- The basic settings (one row).
+CREATE TABLE SysBasicSetting (BuyerCodeLen int, UpdatePath varchar(200));
+INSERT INTO SysBasicSetting VALUES (0, '');
+
+-- Login
+
+-- ADM
+
+-- ARP
+
+-- CDM
+CREATE TABLE CDM_WHBuyer (BuyerCode varchar(20) PRIMARY KEY, BuyerName varchar(100));
+
+-- INV documents
+
+-- INV base settings
+
+-- INV reports
+
+-- PUR

@@ -23,7 +23,7 @@ Public Class OrderSort
 #End Region
 #Region "OS删除"
     Public Function delete(ByVal cOrderSort As String) As Boolean
-        Dim Dal As DAL.ARP.OrderSort = DAL.ARP.OrderSort.Create
+        Dim Dal As DAL.ARP.OrderSort = Global.DAL.ARP.OrderSort.Create
         Dim i As Boolean = Dal.Delete(cOrderSort)
 
         If i Then

@@ -28,7 +28,7 @@ Public Class Barcode1
 
     End Function
     Public Function Delete(ByVal cstr01 As String, ByVal cstr02 As String) As ExecResult
-        Dim dal As DAL.CDM.Barcode.Barcode1 = DAL.CDM.Barcode.Barcode1.Create()
+        Dim dal As DAL.CDM.Barcode.Barcode1 = Global.DAL.CDM.Barcode.Barcode1.Create()
         Return dal.Delete(cstr01, cstr02)
 
     End Function
@@ -36,7 +36,7 @@ Public Class Barcode1
     End Sub
     Public Function Insert(ByVal mdl As Model.CDM.Barcode.Barcode1Info) As ExecResult
 
-        Dim dal As DAL.CDM.Barcode.Barcode1 = DAL.CDM.Barcode.Barcode1.Create()
+        Dim dal As DAL.CDM.Barcode.Barcode1 = Global.DAL.CDM.Barcode.Barcode1.Create()
         Return dal.Insert(mdl)
 
 

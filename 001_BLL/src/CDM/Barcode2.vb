@@ -31,7 +31,7 @@ Public Class Barcode2
     End Function
     Public Function Insert(ByVal mdl As Model.CDM.Barcode.Barcode2Info) As ExecResult
 
-        Dim dal As DAL.CDM.Barcode.Barcode2 = DAL.CDM.Barcode.Barcode2.Create()
+        Dim dal As DAL.CDM.Barcode.Barcode2 = Global.DAL.CDM.Barcode.Barcode2.Create()
         Return dal.Insert(mdl)
 
     End Function

@@ -43,19 +43,19 @@ Public Class BillPF
     End Function
 
     Public Function Delete(ByVal cstr01 As String, ByVal cstr02 As String) As ExecResult
-        Dim dal As DAL.CDM.BillPF.BillPF = DAL.CDM.BillPF.BillPF.Create()
+        Dim dal As DAL.CDM.BillPF.BillPF = Global.DAL.CDM.BillPF.BillPF.Create()
         Return dal.Delete(cstr01, cstr02)
 
 
     End Function
     Public Function Insert(ByVal mdl As Model.CDM.BillPF.BillPFInfo) As ExecResult
 
-        Dim dal As DAL.CDM.BillPF.BillPF = DAL.CDM.BillPF.BillPF.Create()
+        Dim dal As DAL.CDM.BillPF.BillPF = Global.DAL.CDM.BillPF.BillPF.Create()
         Return dal.Insert(mdl)
 
     End Function
     Public Function Update(ByVal mdl As Model.CDM.BillPF.BillPFInfo) As ExecResult
-        Dim dal As DAL.CDM.BillPF.BillPF = DAL.CDM.BillPF.BillPF.Create()
+        Dim dal As DAL.CDM.BillPF.BillPF = Global.DAL.CDM.BillPF.BillPF.Create()
         Return dal.Update(mdl)
 
     End Function

@@ -86,6 +86,14 @@ Public Class INVAJ
     End Function
 #End Region
 
+    ''' <summary>
+    ''' The warning that names the goods whose stock is at or below zero, or "" when there are none.
+    ''' </summary>
+    Private Function IsWarningGoodsNum(ByVal sArr As ArrayList) As String
+        If sArr.Count = 0 Then Return ""
+        Return "以下货品库存不足：" & String.Join(",", sArr.ToArray())
+    End Function
+
 #Region "单据打印"
     Public Function getReportDSet(ByVal OrderSort As String, ByVal OrderCode As String) As DataSet
         ' This local dal hides the shared field, so a new data-layer object is created on every

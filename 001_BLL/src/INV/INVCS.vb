@@ -103,7 +103,7 @@ Public Class INVCS
         Dim Itim_IsSuccess As ExecResultDetails
         Dim IsSuccess As ExecResult
         IsSuccess = INVAJ.Insert(cl(0), ReErr)
-        If IsSuccess.Type = ExecResultType.SucceedType Then
+        If dal.InsertResult(IsSuccess).Type = ExecResultType.SucceedType Then
             ' This loop runs once per sheet row. At the first non-success it sets ReErr to a
             ' message containing the new code and returns False.
             For Each Mrow As DataRow In getReportDtab("cCS01='" & Replace(OrderSort, "'", "''") & "' and cCS03='" & Replace(OrderCode, "'", "''") & "'").Rows

@@ -29,7 +29,17 @@ Namespace My
         
         Public Shared ReadOnly Property [Default]() As MySettings
             Get
-                Return Nothing
+#If _MyType = "WindowsForms" Then
+               If Not addedHandler Then
+                    SyncLock addedHandlerLockObject
+                        If Not addedHandler Then
+                            AddHandler My.Application.Shutdown, AddressOf AutoSaveSettings
+                            addedHandler = True
+                        End If
+                    End SyncLock
+                End If
+#End If
+                Return defaultInstance
             End Get
         End Property
     End Class
@@ -45,7 +55,7 @@ Namespace My
         <Global.System.ComponentModel.Design.HelpKeywordAttribute("My.Settings")>  _
         Friend ReadOnly Property Settings() As Global.BLL.My.MySettings
             Get
-                Return Nothing
+                Return Global.BLL.My.MySettings.Default
             End Get
         End Property
     End Module

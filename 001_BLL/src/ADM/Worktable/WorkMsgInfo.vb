@@ -16,27 +16,27 @@ Public Class WorkMsgInfo
     End Function
     Public Function UpdateReadState(ByVal ReadBool As Boolean, ByVal MsgCode As String) As ExecResult
 
-        Dim Dal As DAL.ADM.Worktable.WorkMsgInfo = DAL.ADM.Worktable.WorkMsgInfo.Create
+        Dim Dal As DAL.ADM.Worktable.WorkMsgInfo = Global.DAL.ADM.Worktable.WorkMsgInfo.Create
          Return Dal.UpdateReadState(ReadBool, MsgCode)
     End Function
     Public Function UpdateSendTime(ByVal SendTime As String, ByVal MsgCode As String) As ExecResult
 
-        Dim Dal As DAL.ADM.Worktable.WorkMsgInfo = DAL.ADM.Worktable.WorkMsgInfo.Create
+        Dim Dal As DAL.ADM.Worktable.WorkMsgInfo = Global.DAL.ADM.Worktable.WorkMsgInfo.Create
         Return Dal.UpdateSendTime(SendTime, MsgCode)
     End Function
     Public Function insert(ByVal os As Model.ADM.Worktable.WorkMsgInfo) As ExecResult
 
-        Dim Dal As DAL.ADM.Worktable.WorkMsgInfo = DAL.ADM.Worktable.WorkMsgInfo.Create
+        Dim Dal As DAL.ADM.Worktable.WorkMsgInfo = Global.DAL.ADM.Worktable.WorkMsgInfo.Create
         Return Dal.Insert(os)
  
     End Function
     Public Function insert(ByVal os As ObjectCollection(Of Model.ADM.Worktable.WorkMsgInfo)) As ExecResult
-        Dim Dal As DAL.ADM.Worktable.WorkMsgInfo = DAL.ADM.Worktable.WorkMsgInfo.Create
+        Dim Dal As DAL.ADM.Worktable.WorkMsgInfo = Global.DAL.ADM.Worktable.WorkMsgInfo.Create
         Return Dal.Insert(os)
     End Function
     Public Function Delete(ByVal MsgCode As String) As ExecResult
 
-        Dim Dal As DAL.ADM.Worktable.WorkMsgInfo = DAL.ADM.Worktable.WorkMsgInfo.Create
+        Dim Dal As DAL.ADM.Worktable.WorkMsgInfo = Global.DAL.ADM.Worktable.WorkMsgInfo.Create
 
         Return Dal.Delete(MsgCode)
 

@@ -33,7 +33,7 @@ Public Class WorkOrderInfo
     ''' <remarks></remarks>
     Public Function insert(ByVal os As Model.ADM.Worktable.WorkOrderInfo) As ExecResult
 
-        Dim Dal As DAL.ADM.Worktable.WorkOrderInfo = DAL.ADM.Worktable.WorkOrderInfo.Create
+        Dim Dal As DAL.ADM.Worktable.WorkOrderInfo = Global.DAL.ADM.Worktable.WorkOrderInfo.Create
         Return Dal.Insert(os)
 
     End Function

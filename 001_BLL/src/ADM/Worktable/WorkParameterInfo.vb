@@ -19,7 +19,7 @@ Public Class WorkParameterInfo
 
     End Function
     Public Function Update(ByVal mdl As Model.ADM.Worktable.WorkParameterInfo) As ExecResult
-        Dim Dal As DAL.ADM.Worktable.WorkParameterInfo = DAL.ADM.Worktable.WorkParameterInfo.Create
+        Dim Dal As DAL.ADM.Worktable.WorkParameterInfo = Global.DAL.ADM.Worktable.WorkParameterInfo.Create
         Return Dal.Update(mdl)
     End Function
 End Class

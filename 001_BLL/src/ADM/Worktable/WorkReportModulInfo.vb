@@ -17,7 +17,7 @@ Public Class WorkReportModulInfo
     End Function
     Public Function Update(ByVal UserCode As String, ByVal ReportBool As Boolean, ByVal os As ObjectCollection(Of Model.ADM.Worktable.WorkReportModulInfo)) As ExecResult
 
-        Dim Dal As DAL.ADM.Worktable.WorkReportModulInfo = DAL.ADM.Worktable.WorkReportModulInfo.Create
+        Dim Dal As DAL.ADM.Worktable.WorkReportModulInfo = Global.DAL.ADM.Worktable.WorkReportModulInfo.Create
         Return Dal.Update(UserCode, ReportBool, os)
 
     End Function

@@ -6,8 +6,8 @@ Imports CustomCommon.Common
 Namespace SAL.Order
 
     ''' <summary>
-    ''' Summary order report. Create and Report both return Nothing, so callers must check before
-    ''' using either result.
+    ''' Summary order report. Report returns Nothing, so callers must check before using its
+    ''' result.
     ''' </summary>
     Public Class SALSafetyReport
         ''' <summary>
@@ -15,7 +15,7 @@ Namespace SAL.Order
         ''' </summary>
         Public Shared Function Create() As SALSafetyReport
 
-            Return Nothing
+            Return New SALSafetyReport
         End Function
 
         ''' <summary>
@@ -38,7 +38,7 @@ Namespace SAL.Order
         ''' </summary>
         Public Shared Function Create() As SalStatAnalysisReport
 
-            Return Nothing
+            Return New SalStatAnalysisReport
         End Function
         ''' <summary>
         ''' 获得订单统计分析报表数据
@@ -62,7 +62,7 @@ Namespace SAL.Order
         ''' 实例.
         ''' </summary>
         Public Shared Function Create() As SalTaxisReport
-            Return Nothing
+            Return New SalTaxisReport
         End Function
 
         ''' <summary>

@@ -14,9 +14,7 @@ Public Class SalOutStockInfo
     ''' </summary>
     Public Shared Function Create() As SalOutStockInfo
 
-        ' Create returns Nothing. Calling an instance method through its result throws
-        ' NullReferenceException, so work on an instance made with New.
-        Return Nothing
+        Return New SalOutStockInfo
     End Function
 
     ''' <summary>

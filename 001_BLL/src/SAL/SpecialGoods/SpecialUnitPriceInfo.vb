@@ -14,7 +14,7 @@ Namespace SAL.SpecialGoods
         ''' </summary>
         Public Shared Function Create() As SpecialUnitPriceInfo
 
-            Return Nothing
+            Return New SpecialUnitPriceInfo
         End Function
 
         ''' <summary>

@@ -1,0 +1,22 @@
+Namespace INV.BaseSetting
+    Public Class DINVSS
+        Public Shared Function Create() As DINVSS
+            Return New DINVSS
+        End Function
+        Public Function Delete(ParamArray Args As Object()) As Object
+            Throw New NotImplementedException("INV base settings: items (INVMA), SS, ST and SU work against the database")
+        End Function
+        Public Function Insert(ParamArray Args As Object()) As Object
+            Throw New NotImplementedException("INV base settings: items (INVMA), SS, ST and SU work against the database")
+        End Function
+        Public Function Update(ParamArray Args As Object()) As Object
+            Throw New NotImplementedException("INV base settings: items (INVMA), SS, ST and SU work against the database")
+        End Function
+        Public Function getInfo(ParamArray Args As Object()) As Object
+            Throw New NotImplementedException("INV base settings: items (INVMA), SS, ST and SU work against the database")
+        End Function
+        Public Function getInfos(ParamArray Args As Object()) As Object
+            Throw New NotImplementedException("INV base settings: items (INVMA), SS, ST and SU work against the database")
+        End Function
+    End Class
+End Namespace

@@ -1,0 +1,22 @@
+Namespace INV.Bill
+    Public Class DINVTG
+        Public Shared Function Create() As DINVTG
+            Return New DINVTG
+        End Function
+        Public Function Delete(ParamArray Args As Object()) As Object
+            Throw New NotImplementedException("INV documents: AJ, AK, CS, CT, PA, PB, TF and TG work against the database")
+        End Function
+        Public Function Insert(ParamArray Args As Object()) As Object
+            Throw New NotImplementedException("INV documents: AJ, AK, CS, CT, PA, PB, TF and TG work against the database")
+        End Function
+        Public Function Update(ParamArray Args As Object()) As Object
+            Throw New NotImplementedException("INV documents: AJ, AK, CS, CT, PA, PB, TF and TG work against the database")
+        End Function
+        Public Function getInfoCollection(ParamArray Args As Object()) As Object
+            Throw New NotImplementedException("INV documents: AJ, AK, CS, CT, PA, PB, TF and TG work against the database")
+        End Function
+        Public Function getInfoDtab(ParamArray Args As Object()) As Object
+            Throw New NotImplementedException("INV documents: AJ, AK, CS, CT, PA, PB, TF and TG work against the database")
+        End Function
+    End Class
+End Namespace

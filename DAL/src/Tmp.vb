@@ -1,2 +1,0 @@
-Namespace SQLHelper
-End Namespace

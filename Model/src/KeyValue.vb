@@ -1,0 +1,2 @@
+Public Class KeyValue
+End Class

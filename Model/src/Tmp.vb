@@ -1,2 +1,0 @@
-Namespace ADM.Worktable
-End Namespace
