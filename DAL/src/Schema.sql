@@ -28,6 +28,11 @@ INSERT INTO SysBasicSetting VALUES (0, '');
 -- CDM
 CREATE TABLE CDM_WHBuyer (BuyerCode varchar(20) PRIMARY KEY, BuyerName varchar(100));
 
+-- INV stock on hand, shared by the INV documents (which post to it), base settings and reports.
+-- Other parts add the columns they need with ALTER TABLE in their own section.
+CREATE TABLE INV_Stock (cGoodsCode varchar(30), cStockCode varchar(20), iNum numeric(18,4) NOT NULL DEFAULT 0,
+    PRIMARY KEY (cGoodsCode, cStockCode));
+
 -- INV documents
 
 -- INV base settings
