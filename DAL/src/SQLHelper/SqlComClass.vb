@@ -7,11 +7,15 @@ Namespace SQLHelper
     Partial Public Class SqlComClass
         ''' <summary>
         ''' Runs the named query kept in SysMessageSql. In its text, @p0, @p1, ... take the values
-        ''' passed as parameters, and {0}, {1}, ... take them as SQL text (filter fragments).
+        ''' passed as parameters, and {0}, {1}, ... take them as SQL text (filter fragments). Values
+        ''' that a caller leaves out at the end are taken as "".
         ''' </summary>
         Public Shared Function MessageSqlDataSet(ByVal SqlName As String, ByVal ParamArray Values As Object()) As DataSet
             Dim SqlText As String = CStr(DbHelper.ExecuteScalar("select SqlText from SysMessageSql where SqlName=@p0", SqlName))
             If SqlText Is Nothing Then Throw New ArgumentException("No query is named " & SqlName & ".", NameOf(SqlName))
+            Dim Used As Integer = Text.RegularExpressions.Regex.Matches(SqlText, "\{(\d+)\}|@p(\d+)").Cast(Of Text.RegularExpressions.Match)().
+                Select(Function(m) CInt(m.Groups(1).Value & m.Groups(2).Value) + 1).DefaultIfEmpty(0).Max()
+            If Values.Length < Used Then Values = Values.Concat(Enumerable.Repeat(Of Object)("", Used - Values.Length)).ToArray()
             Dim Texts As Object() = Values.Select(Function(v) If(v Is Nothing, "", v.ToString())).ToArray()
             Return DbHelper.QueryDataSet(String.Format(SqlText, Texts), Values)
         End Function
