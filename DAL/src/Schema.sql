@@ -20,8 +20,21 @@ CREATE TABLE SysBasicSetting (BuyerCodeLen int, UpdatePath varchar(200));
 INSERT INTO SysBasicSetting VALUES (0, '');
 
 -- Login
+CREATE TABLE SysUser (UserCode varchar(20) PRIMARY KEY, UserName varchar(50), PwdCode varchar(50) NOT NULL DEFAULT '',
+    LoginState boolean NOT NULL DEFAULT false);
+CREATE TABLE SysLoginLog (LogID serial PRIMARY KEY, UserCode varchar(20), UserName varchar(50), LgBool boolean, LgTime timestamp);
 
 -- ADM
+CREATE TABLE ADM_WorkMsg (MsgCode varchar(30) PRIMARY KEY, UserCode varchar(20), MsgText text, SendTime timestamp, ReadBool boolean);
+CREATE TABLE ADM_WorkOrder (OrderCode varchar(30) PRIMARY KEY, UserCode varchar(20), OrderText text, State varchar(10));
+CREATE TABLE ADM_WorkParameter (UserCode varchar(20) PRIMARY KEY, RefreshTime int, ShowMsgBool boolean);
+CREATE TABLE ADM_WorkReportModul (UserCode varchar(20), ReportBool boolean, ModulCode varchar(30), ModulName varchar(50),
+    PRIMARY KEY (UserCode, ReportBool, ModulCode));
+INSERT INTO SysMessageSql VALUES
+    ('GetWorkMsg', 'select * from ADM_WorkMsg where UserCode=@p0 {1} order by SendTime desc, MsgCode'),
+    ('GetWorkOrder', 'select * from ADM_WorkOrder where UserCode=@p0 and (@p1='''' or State=@p1) {2} order by OrderCode'),
+    ('GetWorkParameter', 'select * from ADM_WorkParameter where UserCode=@p0'),
+    ('GetWorkReportModul', 'select * from ADM_WorkReportModul where UserCode=@p0 and ReportBool=@p1 {2} order by ModulCode');
 
 -- ARP
 
