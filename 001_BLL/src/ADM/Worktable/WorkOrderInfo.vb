@@ -20,7 +20,7 @@ Public Class WorkOrderInfo
 
         Dim dao As DAL.ADM.Worktable.WorkOrderInfo = DAL.ADM.Worktable.WorkOrderInfo.Create()
 
-        Dim dt As DataTable = SqlComClass.MessageSqlDataTable("GetWorkOrder", UserCode, "", "")
+        Dim dt As DataTable = SqlComClass.MessageSqlDataTable("GetWorkOrder", UserCode)
 
         Return dao.LoadInfoCollection(dt)
 
