@@ -36,6 +36,30 @@ CREATE TABLE INV_Stock (cGoodsCode varchar(30), cStockCode varchar(20), iNum num
 -- INV documents
 
 -- INV base settings
+CREATE TABLE INVSS (Code varchar(20) PRIMARY KEY, Name varchar(100));
+CREATE TABLE INVST (cdpid varchar(20) PRIMARY KEY, cdpName varchar(100));
+CREATE TABLE INVMA (cMA06 varchar(30) PRIMARY KEY, cGoodsName varchar(100), cUnit varchar(20), cBzUnit varchar(20),
+    cVenderCode varchar(20), bBatch boolean NOT NULL DEFAULT false, bControl boolean NOT NULL DEFAULT false,
+    bInControl boolean NOT NULL DEFAULT false, bExcessPay boolean NOT NULL DEFAULT false,
+    iMaxNum numeric(18,4) NOT NULL DEFAULT 0, iSafeNum numeric(18,4) NOT NULL DEFAULT 0,
+    iPrice numeric(18,4) NOT NULL DEFAULT 0, cdpid varchar(20) REFERENCES INVST, imgPic bytea);
+-- One cUnit holds iRate of the item's base unit (INVMA.cUnit).
+CREATE TABLE INVSU (cGoodsCode varchar(30) REFERENCES INVMA ON DELETE CASCADE, cUnit varchar(20),
+    iRate numeric(18,6) NOT NULL DEFAULT 1, PRIMARY KEY (cGoodsCode, cUnit));
+-- Unit prices of an item: for customer cCode when bSale, else from supplier cCode; in effect from dStart.
+CREATE TABLE INVMA_Price (cGoodsCode varchar(30), cCode varchar(20), bSale boolean NOT NULL, cTaxType varchar(20) NOT NULL DEFAULT '',
+    iTax numeric(9,4) NOT NULL DEFAULT 0, cPriceType varchar(20) NOT NULL DEFAULT '', iUnitPrice numeric(18,6) NOT NULL,
+    dStart date NOT NULL DEFAULT current_date);
+-- The lines of documents whose goods leave or use stock: the documents' line tables are joined here.
+CREATE VIEW INVMA_OrderLine AS SELECT ''::varchar AS OrderSort, ''::varchar AS OrderCode, ''::varchar AS cGoodsCode,
+    ''::varchar AS cStockCode, ''::varchar AS cUnit, 0::numeric AS iNum WHERE false;
+-- The stock of an item in one stock, or in all stocks for ''.
+CREATE FUNCTION INV_StockNum(g text, s text) RETURNS numeric AS
+    'SELECT coalesce(sum(iNum), 0) FROM INV_Stock WHERE cGoodsCode = g AND (s = '''' OR cStockCode = s)' LANGUAGE sql STABLE;
+-- How many base units one unit u of item g holds (1 for its base unit), null for a unit it lacks.
+CREATE FUNCTION INVSU_Rate(g text, u text) RETURNS numeric AS
+    'SELECT coalesce((SELECT iRate FROM INVSU WHERE cGoodsCode = g AND cUnit = u), (SELECT 1 FROM INVMA WHERE cMA06 = g AND cUnit = u))'
+    LANGUAGE sql STABLE;
 
 -- INV reports
 
