@@ -50,7 +50,8 @@ CREATE TABLE INVSU (cGoodsCode varchar(30) REFERENCES INVMA ON DELETE CASCADE, c
 CREATE TABLE INVMA_Price (cGoodsCode varchar(30), cCode varchar(20), bSale boolean NOT NULL, cTaxType varchar(20) NOT NULL DEFAULT '',
     iTax numeric(9,4) NOT NULL DEFAULT 0, cPriceType varchar(20) NOT NULL DEFAULT '', iUnitPrice numeric(18,6) NOT NULL,
     dStart date NOT NULL DEFAULT current_date);
--- The lines of documents whose goods leave or use stock: the documents' line tables are joined here.
+-- The document lines that ReCheckExcessPayNum, ReBatchGoodsPayBool and ReUnitToOrderUseByDelBool read.
+-- It has no rows until the documents' line tables are selected into it.
 CREATE VIEW INVMA_OrderLine AS SELECT ''::varchar AS OrderSort, ''::varchar AS OrderCode, ''::varchar AS cGoodsCode,
     ''::varchar AS cStockCode, ''::varchar AS cUnit, 0::numeric AS iNum WHERE false;
 -- The stock of an item in one stock, or in all stocks for ''.
