@@ -24,6 +24,21 @@ INSERT INTO SysBasicSetting VALUES (0, '');
 -- ADM
 
 -- ARP
+CREATE TABLE ARP_OrderSort (OrderSort varchar(20) PRIMARY KEY, OrderSortName varchar(50));
+-- The function list: one entry for each order sort, named after it.
+CREATE TABLE ARP_OrderSortFun (OrderSort varchar(20) PRIMARY KEY, FunName varchar(50));
+CREATE TABLE ARP_GatherAccount (OrderSort varchar(20), OrderCode varchar(40), OrderDate timestamp, BuyerCode varchar(20),
+    OrderType int NOT NULL DEFAULT 0, CheckBool boolean NOT NULL DEFAULT false, CheckPsn varchar(20), PRIMARY KEY (OrderSort, OrderCode));
+CREATE TABLE ARP_GatherAccountS (OrderSort varchar(20), OrderCode varchar(40), OrderItem int, UnitPrice numeric(18,6) NOT NULL DEFAULT 0,
+    ContactNumMain numeric(18,6) NOT NULL DEFAULT 0, UnitPriceMain numeric(18,6) NOT NULL DEFAULT 0, PRIMARY KEY (OrderSort, OrderCode, OrderItem));
+CREATE TABLE ARP_GatherAccountLC (GahterAccountCode varchar(40), OrderSort varchar(20), OrderCode varchar(40), MoneyCode varchar(10), AccountType varchar(10));
+INSERT INTO SysMessageSql VALUES
+    ('GetOrderSort', 'select * from ARP_OrderSort where 1=1 {0} order by OrderSort'),
+    ('GetARPGatherAccount', 'select * from ARP_GatherAccount where 1=1 {0} order by OrderSort, OrderCode'),
+    ('GetARPGatherAccountInfo', 'select * from ARP_GatherAccount where OrderSort=@p0 and OrderCode=@p1 {2}'),
+    ('GetAInfo', 'select OrderCode from ARP_GatherAccount where OrderSort=@p0 and OrderCode=@p1'),
+    ('GetARPGatherAccountS', 'select * from ARP_GatherAccountS where 1=1 {0} order by OrderSort, OrderCode, OrderItem'),
+    ('GetARPLC', 'select * from ARP_GatherAccountLC where 1=1 {0} order by GahterAccountCode');
 
 -- CDM
 CREATE TABLE CDM_WHBuyer (BuyerCode varchar(20) PRIMARY KEY, BuyerName varchar(100));

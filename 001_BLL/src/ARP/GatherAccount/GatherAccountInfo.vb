@@ -22,7 +22,7 @@ Public Class GatherAccountInfo
     Public Function getInfo(ByVal OrderSort As String, ByVal OrderCode As String, Optional ByVal Filter As String = "") As Model.ARP.GatherAccount.GatherAccountInfo
 
         Dim dao As DAL.ARP.GatherAccount.GatherAccountInfo = DAL.ARP.GatherAccount.GatherAccountInfo.Create()
-        Dim dt As DataTable = SqlComClass.MessageSqlDataTable("GetARPGatherAccount", OrderSort, OrderCode, Filter)
+        Dim dt As DataTable = SqlComClass.MessageSqlDataTable("GetARPGatherAccountInfo", OrderSort, OrderCode, Filter)
 
         Return dao.LoadInfo_Detail(dt)
 
