@@ -41,7 +41,13 @@ Namespace Global.DbHelperSQL
         End Function
 
         Public Shared Function Query(ByVal Sql As String, ByVal ParamArray Values As Object()) As DataTable
-            Return QueryDataSet(Sql, Values).Tables(0)
+            Dim Dtab As New DataTable
+            Using Conn As New NpgsqlConnection(CustomCommon.General.ConnectionString)
+                Using Adapter As New NpgsqlDataAdapter(NewCommand(Conn, New DbOperation(Sql, Values)))
+                    Adapter.Fill(Dtab)
+                End Using
+            End Using
+            Return Dtab
         End Function
 
         ''' <summary>

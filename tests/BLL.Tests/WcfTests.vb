@@ -3,6 +3,10 @@ Imports SolviLix.WcfSBLL
 Imports Model.ARP.GatherAccount
 
 Public Class WcfTests
+    Public Sub New()
+        TestDb.Init()
+    End Sub
+
     <Fact>
     Public Sub AccountCallReachesTheBusinessLayerAndReErrComesBack()
         Dim Address As String = "http://127.0.0.1:8732/ERP/AccountManager"
