@@ -34,6 +34,25 @@ CREATE TABLE INV_Stock (cGoodsCode varchar(30), cStockCode varchar(20), iNum num
     PRIMARY KEY (cGoodsCode, cStockCode));
 
 -- INV documents
+-- One row per document line, the header fields repeated on each; a row without goods is a
+-- document's header before its first line. AK, CT, PB and TG are records keyed by their 01 and 02.
+CREATE TABLE INVAJ (cAJ01 varchar(10), cAJ02 varchar(30), cAJ03 varchar(10), cAJ04 varchar(30), dAJ06 timestamp,
+    cAJ07 varchar(200), dMM01 timestamp, cUS01 varchar(20), cCH01 varchar(20), dCH06 timestamp, iState int,
+    cGoodsCode varchar(30), cStockCode varchar(20), iQty numeric(18,4));
+CREATE TABLE INVCS (cCS01 varchar(10), cCS03 varchar(30), dCS06 timestamp, cCS09 varchar(20), cCS10 varchar(20),
+    dCS11 timestamp, cCS12 varchar(200), cGoodsCode varchar(30), cStockCode varchar(20), iQty numeric(18,4));
+CREATE TABLE INVPA (cPA01 varchar(10), cPA03 varchar(30), cGoodsCode varchar(30), cStockCode varchar(20),
+    iQty numeric(18,4));
+CREATE TABLE INVTF (cTF01 varchar(10), cTF03 varchar(30), cGoodsCode varchar(30), cStockCode varchar(20),
+    cInStockCode varchar(20), iQty numeric(18,4));
+CREATE TABLE INVAK (cAK01 varchar(20), cAK02 varchar(30), cAK03 varchar(200), PRIMARY KEY (cAK01, cAK02));
+CREATE TABLE INVCT (cCT01 varchar(20), cCT02 varchar(30), cCT03 varchar(200), PRIMARY KEY (cCT01, cCT02));
+CREATE TABLE INVPB (cPB01 varchar(20), cPB02 varchar(30), cPB03 varchar(200), PRIMARY KEY (cPB01, cPB02));
+CREATE TABLE INVTG (cTG01 varchar(20), cTG02 varchar(30), cTG03 varchar(200), PRIMARY KEY (cTG01, cTG02));
+-- AJ's report data: each line with the stock on hand (iNum) of its goods in its stock; the
+-- document is named by cOrderSort and XH_RCVKey+XH_SendKey.
+CREATE VIEW vINVAJReport AS SELECT a.*, a.cAJ01 AS cOrderSort, a.cAJ02::text AS XH_RCVKey, ''::text AS XH_SendKey,
+    COALESCE(s.iNum, 0) AS iNum FROM INVAJ a LEFT JOIN INV_Stock s ON s.cGoodsCode = a.cGoodsCode AND s.cStockCode = a.cStockCode;
 
 -- INV base settings
 

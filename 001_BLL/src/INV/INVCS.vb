@@ -104,9 +104,12 @@ Public Class INVCS
         Dim IsSuccess As ExecResult
         IsSuccess = INVAJ.Insert(cl(0), ReErr)
         If dal.InsertResult(IsSuccess).Type = ExecResultType.SucceedType Then
-            ' This loop runs once per sheet row. At the first non-success it sets ReErr to a
-            ' message containing the new code and returns False.
+            ' This loop inserts one line per sheet row, with the row's goods, stock and quantity. At
+            ' the first non-success it sets ReErr to a message containing the new code and returns False.
             For Each Mrow As DataRow In getReportDtab("cCS01='" & Replace(OrderSort, "'", "''") & "' and cCS03='" & Replace(OrderCode, "'", "''") & "'").Rows
+                cl(0).cGoodsCode = Convert.ToString(Mrow("cGoodsCode"))
+                cl(0).cStockCode = Convert.ToString(Mrow("cStockCode"))
+                cl(0).iQty = Convert.ToDecimal(Mrow("iQty"))
                 Itim_IsSuccess = dal.InsertResult(INVAJ.Insert(cl(0), ReErr))
                 If Itim_IsSuccess.Type <> ExecResultType.SucceedType Then
                     ReErr = "单据编号：" & OrderCodeasutosum & "生成失败！"

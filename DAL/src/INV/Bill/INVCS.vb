@@ -1,58 +1,73 @@
+Imports Model.INV.Bill
+Imports DbHelperSQL
 Namespace INV.Bill
     Public Interface IINVCS
-        Function Delete(ParamArray Args As Object()) As Object
-        Function Insert(ParamArray Args As Object()) As Object
-        Function InsertResult(ParamArray Args As Object()) As Object
-        Function ReOrderUnCheckedDol(ParamArray Args As Object()) As Object
-        Function Update(ParamArray Args As Object()) As Object
-        Function addDboperationList(ParamArray Args As Object()) As Object
-        Function getINVCSInfoCollection(ParamArray Args As Object()) As Object
-        Function getInfo(ParamArray Args As Object()) As Object
-        Function getNewOrderCode(ParamArray Args As Object()) As Object
-        Function getNewOrderCode_byOrderSort(ParamArray Args As Object()) As Object
-        Function getReportDSet(ParamArray Args As Object()) As Object
-        Function getReportDtab(ParamArray Args As Object()) As Object
+        Function Delete(ByVal cCS01 As String, ByVal cCS03 As String, ByRef ReErr As String) As ExecResult
+        Function Insert(ByVal mdl As INVCSInfo, ByRef ReErr As String) As ExecResult
+        Function InsertResult(ByVal Result As ExecResult) As ExecResultDetails
+        Function ReOrderUnCheckedDol(ByVal OrderSort As String, ByVal OrderCode As String) As DbOperationList
+        Function Update(ByVal mdl As INVCSInfo, ByRef ReErr As String) As ExecResult
+        Function addDboperationList(ByVal dol As DbOperationList, ByRef ReErr As String) As Boolean
+        Function getINVCSInfoCollection(ByVal bp As String, ByVal cCS01 As String, ByVal cCS03 As String) As INVCSInfoCollection
+        Function getInfo(ByVal Filter As String) As INVCSInfoCollection
+        Function getNewOrderCode(ByVal Sort As String, ByVal D As Date) As String
+        Function getNewOrderCode_byOrderSort(ByVal OrderCodeList As ObjectCollection(Of String), ByVal Pstr As String, ByVal datevalue As Date) As String
+        Function getReportDSet(ByVal OrderSort As String, ByVal OrderCode As String) As DataSet
+        Function getReportDtab(ByVal Filter As String) As DataTable
     End Interface
+    ''' <summary>
+    ''' CS stock-count sheets, one row a line in INVCS; cCS10 and dCS11 hold the sheet's check.
+    ''' </summary>
     Public Class INVCS
         Implements IINVCS
+        Private Shared ReadOnly T As New BillTable("INVCS", "cCS01", "cCS03", True)
         Public Shared Function Create() As INVCS
             Return New INVCS
         End Function
-        Public Function Delete(ParamArray Args As Object()) As Object Implements IINVCS.Delete
-            Throw New NotImplementedException("INV documents: AJ, AK, CS, CT, PA, PB, TF and TG work against the database")
+        Public Function Delete(ByVal cCS01 As String, ByVal cCS03 As String, ByRef ReErr As String) As ExecResult Implements IINVCS.Delete
+            Return T.Delete(cCS01, cCS03, ReErr)
         End Function
-        Public Function Insert(ParamArray Args As Object()) As Object Implements IINVCS.Insert
-            Throw New NotImplementedException("INV documents: AJ, AK, CS, CT, PA, PB, TF and TG work against the database")
+        Public Function Insert(ByVal mdl As INVCSInfo, ByRef ReErr As String) As ExecResult Implements IINVCS.Insert
+            Return T.Insert(mdl, ReErr)
         End Function
-        Public Function InsertResult(ParamArray Args As Object()) As Object Implements IINVCS.InsertResult
-            Throw New NotImplementedException("INV documents: AJ, AK, CS, CT, PA, PB, TF and TG work against the database")
+        Public Function InsertResult(ByVal Result As ExecResult) As ExecResultDetails Implements IINVCS.InsertResult
+            Return New ExecResultDetails(Result)
         End Function
-        Public Function ReOrderUnCheckedDol(ParamArray Args As Object()) As Object Implements IINVCS.ReOrderUnCheckedDol
-            Throw New NotImplementedException("INV documents: AJ, AK, CS, CT, PA, PB, TF and TG work against the database")
+        ''' <summary>
+        ''' Deletes the adjustment built from the sheet (cAJ03, cAJ04) and clears the sheet's check.
+        ''' </summary>
+        Public Function ReOrderUnCheckedDol(ByVal OrderSort As String, ByVal OrderCode As String) As DbOperationList Implements IINVCS.ReOrderUnCheckedDol
+            Dim dol As New DbOperationList
+            dol.Add("delete from INVAJ where cAJ03=@p0 and cAJ04=@p1", OrderSort, OrderCode)
+            dol.Add("update INVCS set cCS10=null, dCS11=null where cCS01=@p0 and cCS03=@p1", OrderSort, OrderCode)
+            Return dol
         End Function
-        Public Function Update(ParamArray Args As Object()) As Object Implements IINVCS.Update
-            Throw New NotImplementedException("INV documents: AJ, AK, CS, CT, PA, PB, TF and TG work against the database")
+        Public Function Update(ByVal mdl As INVCSInfo, ByRef ReErr As String) As ExecResult Implements IINVCS.Update
+            Return T.Update(mdl, ReErr)
         End Function
-        Public Function addDboperationList(ParamArray Args As Object()) As Object Implements IINVCS.addDboperationList
-            Throw New NotImplementedException("INV documents: AJ, AK, CS, CT, PA, PB, TF and TG work against the database")
+        Public Function addDboperationList(ByVal dol As DbOperationList, ByRef ReErr As String) As Boolean Implements IINVCS.addDboperationList
+            Return DbHelper.ExecuteList(dol, ReErr)
         End Function
-        Public Function getINVCSInfoCollection(ParamArray Args As Object()) As Object Implements IINVCS.getINVCSInfoCollection
-            Throw New NotImplementedException("INV documents: AJ, AK, CS, CT, PA, PB, TF and TG work against the database")
+        ''' <summary>
+        ''' The lines of the sheets the keys name; bp does not narrow them.
+        ''' </summary>
+        Public Function getINVCSInfoCollection(ByVal bp As String, ByVal cCS01 As String, ByVal cCS03 As String) As INVCSInfoCollection Implements IINVCS.getINVCSInfoCollection
+            Return T.Load(Of INVCSInfo, INVCSInfoCollection)(cCS01, cCS03)
         End Function
-        Public Function getInfo(ParamArray Args As Object()) As Object Implements IINVCS.getInfo
-            Throw New NotImplementedException("INV documents: AJ, AK, CS, CT, PA, PB, TF and TG work against the database")
+        Public Function getInfo(ByVal Filter As String) As INVCSInfoCollection Implements IINVCS.getInfo
+            Return T.Find(Of INVCSInfo, INVCSInfoCollection)(Filter)
         End Function
-        Public Function getNewOrderCode(ParamArray Args As Object()) As Object Implements IINVCS.getNewOrderCode
-            Throw New NotImplementedException("INV documents: AJ, AK, CS, CT, PA, PB, TF and TG work against the database")
+        Public Function getNewOrderCode(ByVal Sort As String, ByVal D As Date) As String Implements IINVCS.getNewOrderCode
+            Return T.NewCode(Sort, D)
         End Function
-        Public Function getNewOrderCode_byOrderSort(ParamArray Args As Object()) As Object Implements IINVCS.getNewOrderCode_byOrderSort
-            Throw New NotImplementedException("INV documents: AJ, AK, CS, CT, PA, PB, TF and TG work against the database")
+        Public Function getNewOrderCode_byOrderSort(ByVal OrderCodeList As ObjectCollection(Of String), ByVal Pstr As String, ByVal datevalue As Date) As String Implements IINVCS.getNewOrderCode_byOrderSort
+            Return T.NewCode(Pstr, datevalue, OrderCodeList)
         End Function
-        Public Function getReportDSet(ParamArray Args As Object()) As Object Implements IINVCS.getReportDSet
-            Throw New NotImplementedException("INV documents: AJ, AK, CS, CT, PA, PB, TF and TG work against the database")
+        Public Function getReportDSet(ByVal OrderSort As String, ByVal OrderCode As String) As DataSet Implements IINVCS.getReportDSet
+            Return T.ReportDSet(OrderSort, OrderCode)
         End Function
-        Public Function getReportDtab(ParamArray Args As Object()) As Object Implements IINVCS.getReportDtab
-            Throw New NotImplementedException("INV documents: AJ, AK, CS, CT, PA, PB, TF and TG work against the database")
+        Public Function getReportDtab(ByVal Filter As String) As DataTable Implements IINVCS.getReportDtab
+            Return T.ReportDtab(Filter)
         End Function
     End Class
 End Namespace

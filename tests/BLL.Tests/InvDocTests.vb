@@ -1,0 +1,84 @@
+Imports DbHelperSQL
+Imports Model.INV.Bill
+
+Public Class InvDocTests
+    Public Sub New()
+        TestDb.Init()
+    End Sub
+
+    Private Shared Function Stock(ByVal Goods As String, ByVal Store As String) As Decimal
+        Return CDec(If(DbHelper.ExecuteScalar("select iNum from INV_Stock where cGoodsCode=@p0 and cStockCode=@p1", Goods, Store), 0D))
+    End Function
+
+    Private Shared Function AJLine(ByVal Code As String, ByVal Goods As String, ByVal Qty As Decimal) As INVAJInfo
+        Return New INVAJInfo With {.cAJ01 = "AJ", .cAJ02 = Code, .dAJ06 = #1/2/2026#, .cGoodsCode = Goods, .cStockCode = "W1", .iQty = Qty}
+    End Function
+
+    <Fact>
+    Public Sub AdjustmentIsWrittenListedAndDeleted()
+        Dim Doc = BLL.INV.INVAJ.Create(), ReErr As String = ""
+        Assert.Equal(CustomCommon.ExecResult.Succeed, Doc.Insert(AJLine("T6AJ1", "T6G1", 2), ReErr))
+        Doc.Insert(AJLine("T6AJ1", "T6G2", 3), ReErr)
+        Dim Line = AJLine("T6AJ1", "T6G2", 5) : Line.cAJ07 = "note"
+        Assert.Equal(CustomCommon.ExecResult.Succeed, Doc.Update(Line, ReErr))
+        Assert.Equal({2D, 5D}, Doc.getINVAJInfoCollection("", "AJ", "T6AJ1").OrderBy(Function(i) i.cGoodsCode).Select(Function(i) i.iQty))
+        Assert.Equal("T6G2", Doc.getInfo(" and cAJ07='note'").Single().cGoodsCode)
+        Assert.Equal(2, Doc.getReportDSet("AJ", "T6AJ1").Tables(0).Rows.Count)
+        Assert.Equal(CustomCommon.ExecResult.Succeed, Doc.Delete("AJ", "T6AJ1", ReErr))
+        Assert.Equal(CustomCommon.ExecResult.Fail, Doc.Delete("AJ", "T6AJ1", ReErr))
+        Assert.Empty(Doc.getINVAJInfoCollection("", "AJ", "T6AJ1"))
+    End Sub
+
+    <Fact>
+    Public Sub PostingAndReversingAnAdjustmentLeavesTheStockAndWarnsOfGoodsAtOrBelowZero()
+        Dim Doc = BLL.INV.INVAJ.Create(), ReErr As String = ""
+        DbHelper.Execute("insert into INV_Stock values ('T6W1','W1',4),('T6W2','W1',1),('T6W3','W1',9),('T6W4','W1',1)")
+        Doc.Insert(AJLine("T6AJ2", "T6W1", -4), ReErr)
+        Doc.Insert(AJLine("T6AJ2", "T6W2", -3), ReErr)
+        Doc.Insert(AJLine("T6AJ2", "T6W3", -1), ReErr)
+        Doc.Insert(AJLine("T6AJ2", "T6W4", 6), ReErr)
+        Assert.True(Doc.UpdateStock("AJ", "T6AJ2", True, ReErr))
+        Assert.Equal({0D, -2D, 8D, 7D}, {Stock("T6W1", "W1"), Stock("T6W2", "W1"), Stock("T6W3", "W1"), Stock("T6W4", "W1")})
+        Assert.Equal({"T6W1", "T6W2"}, ReErr.Split("："c)(1).Split(","c).OrderBy(Function(s) s))
+        Assert.True(Doc.UpdateStock("AJ", "T6AJ2", False, ReErr))
+        Assert.Equal({4D, 1D, 9D, 1D}, {Stock("T6W1", "W1"), Stock("T6W2", "W1"), Stock("T6W3", "W1"), Stock("T6W4", "W1")})
+        Assert.Equal("", ReErr)
+    End Sub
+
+    <Fact>
+    Public Sub NewCodesFollowTheHighestAndSkipTheListed()
+        Dim Doc = BLL.INV.INVAJ.Create(), ReErr As String = ""
+        Assert.Equal("AJ202603010001", Doc.getNewOrderCode("AJ", #3/1/2026#))
+        Doc.Insert(AJLine("AJ202603010007", "T6N", 1), ReErr)
+        Doc.Insert(AJLine("AJ202603020009", "T6N", 1), ReErr)
+        Assert.Equal("AJ202603010008", Doc.getNewOrderCode("AJ", #3/1/2026#))
+        Dim Taken As New CustomCommon.ObjectCollection(Of String) From {"AJ202603010008", "AJ202603010009"}
+        Assert.Equal("AJ202603010010", Doc.getNewOrderCode_byOrderSort(Taken, "AJ", #3/1/2026#))
+        Assert.Equal("CS202603010001", BLL.INV.INVCS.Create().getNewOrderCode("CS", #3/1/2026#))
+    End Sub
+
+    <Fact>
+    Public Sub AdjustmentIsBuiltFromACountSheetAndUndoneWithIt()
+        Dim Doc = BLL.INV.INVCS.Create(), ReErr As String = ""
+        For Each Row In {("T6C1", 2D), ("T6C2", -1D)}
+            Assert.Equal(CustomCommon.ExecResult.Succeed, Doc.Insert(New INVCSInfo With {.cCS01 = "CS", .cCS03 = "T6CS1", .dCS06 = #4/5/2026#,
+                .cCS09 = "u1", .cCS10 = "c1", .dCS11 = #4/6/2026#, .cCS12 = "count", .cGoodsCode = Row.Item1, .cStockCode = "W2", .iQty = Row.Item2}, ReErr))
+        Next
+        Assert.True(Doc.BuildAdjustOrder("CS", "T6CS1", ReErr))
+        Dim Lines = BLL.INV.INVAJ.Create().getInfo(" and cAJ03='CS' and cAJ04='T6CS1'")
+        Assert.Equal({"T6C1", "T6C2"}, Lines.Select(Function(i) i.cGoodsCode).OrderBy(Function(s) s))
+        Assert.Equal({2D, -1D}, Lines.OrderBy(Function(i) i.cGoodsCode).Select(Function(i) i.iQty))
+        Assert.All(Lines, Sub(i) Assert.Equal(("AJ202604050001", "count", "c1", #4/6/2026#, "W2"), (i.cAJ02, i.cAJ07, i.cCH01, i.dCH06, i.cStockCode)))
+        Assert.True(Doc.ReOrderUnCheckedBool("CS", "T6CS1", ReErr))
+        Assert.Empty(BLL.INV.INVAJ.Create().getInfo(" and cAJ04='T6CS1'"))
+        Assert.All(Doc.getINVCSInfoCollection("", "CS", "T6CS1"), Sub(i) Assert.Null(i.cCS10))
+        Assert.Equal(2, Doc.getInfo(" and cCS03='T6CS1'").Count)
+    End Sub
+
+    <Fact>
+    Public Sub NoAdjustmentIsBuiltFromASheetWithoutRows()
+        Dim ReErr As String = "", Before = DbHelper.ExecuteScalar("select count(*) from INVAJ")
+        Assert.False(BLL.INV.INVCS.Create().BuildAdjustOrder("CS", "T6NONE", ReErr))
+        Assert.Equal(Before, DbHelper.ExecuteScalar("select count(*) from INVAJ"))
+    End Sub
+End Class
