@@ -81,4 +81,56 @@ Public Class InvDocTests
         Assert.False(BLL.INV.INVCS.Create().BuildAdjustOrder("CS", "T6NONE", ReErr))
         Assert.Equal(Before, DbHelper.ExecuteScalar("select count(*) from INVAJ"))
     End Sub
+
+    <Fact>
+    Public Sub ReceiptPostsAndReversesAndNamesGoodsThatReversingTakesBelowZero()
+        Dim Doc = BLL.INV.INVPA.Create(), ReErr As String = ""
+        DbHelper.Execute("insert into INV_Stock values ('T6P1','W3',1)")
+        For Each Goods In {"T6P1", "T6P2"}
+            Assert.Equal(CustomCommon.ExecResult.Succeed, Doc.Insert(New INVPAInfo With {.cPA01 = "PA", .cPA03 = "T6PA1", .cGoodsCode = Goods, .cStockCode = "W3", .iQty = 5}, ReErr))
+        Next
+        Assert.Equal("", Doc.RePpperLimitBool("PA", "T6PA1"))
+        Assert.Equal("T6P1,T6P2", Doc.RePpperLimitBool("PA", "T6PA1", False))
+        Assert.True(Doc.UpdateStock("PA", "T6PA1", True, ReErr))
+        Assert.Equal({6D, 5D}, {Stock("T6P1", "W3"), Stock("T6P2", "W3")})
+        Assert.Equal("", Doc.RePpperLimitBool("PA", "T6PA1", False))
+        Assert.True(Doc.UpdateStock("PA", "T6PA1", False, ReErr))
+        Assert.Equal({1D, 0D}, {Stock("T6P1", "W3"), Stock("T6P2", "W3")})
+        Assert.Equal(2, Doc.getInfo(" and cPA03='T6PA1'", "PA").Count)
+        Assert.Empty(Doc.getInfo(" and cPA03='T6PA1'", "PX"))
+        Assert.Equal(2, Doc.getReportDtab("cPA03='T6PA1'").Rows.Count)
+    End Sub
+
+    <Fact>
+    Public Sub TransferMovesStockAndMovesItBack()
+        Dim Doc = BLL.INV.INVTF.Create(), ReErr As String = ""
+        DbHelper.Execute("insert into INV_Stock values ('T6T1','WA',10)")
+        Doc.Insert(New INVTFInfo With {.cTF01 = "TF", .cTF03 = "T6TF1", .cGoodsCode = "T6T1", .cStockCode = "WA", .cInStockCode = "WB", .iQty = 4}, ReErr)
+        Assert.True(Doc.UpdateStock("TF", "T6TF1", True, ReErr))
+        Assert.Equal({6D, 4D}, {Stock("T6T1", "WA"), Stock("T6T1", "WB")})
+        Assert.True(Doc.UpdateStock("TF", "T6TF1", False, ReErr))
+        Assert.Equal({10D, 0D}, {Stock("T6T1", "WA"), Stock("T6T1", "WB")})
+        Assert.Equal("WB", Doc.getINVTFInfoCollection("", "TF", "T6TF1").Single().cInStockCode)
+        Assert.Equal(1, Doc.getReportDSet("TF", "T6TF1").Tables(0).Rows.Count)
+    End Sub
+
+    <Fact>
+    Public Sub KeyedRecordsAreWrittenListedAndDeleted()
+        Dim ReErr As String = ""
+        Dim AK = BLL.INV.INVAK.Create(), CT = BLL.INV.INVCT.Create(), PB = BLL.INV.INVPB.Create(), TG = BLL.INV.INVTG.Create()
+        AK.Insert(New INVAKInfo With {.cAK01 = "T6", .cAK02 = "1", .cAK03 = "a"}, ReErr)
+        CT.Insert(New INVCTInfo With {.cCT01 = "T6", .cCT02 = "1", .cCT03 = "a"}, ReErr)
+        PB.Insert(New INVPBInfo With {.cPB01 = "T6", .cPB02 = "1", .cPB03 = "a"}, ReErr)
+        TG.Insert(New INVTGInfo With {.cTG01 = "T6", .cTG02 = "1", .cTG03 = "a"}, ReErr)
+        Assert.Equal(CustomCommon.ExecResult.Succeed, AK.Update(New INVAKInfo With {.cAK01 = "T6", .cAK02 = "1", .cAK03 = "b"}, ReErr))
+        CT.Update(New INVCTInfo With {.cCT01 = "T6", .cCT02 = "1", .cCT03 = "b"}, ReErr)
+        PB.Update(New INVPBInfo With {.cPB01 = "T6", .cPB02 = "1", .cPB03 = "b"})
+        TG.Update(New INVTGInfo With {.cTG01 = "T6", .cTG02 = "1", .cTG03 = "b"}, ReErr)
+        Assert.Equal({"b", "b", "b", "b"}, {AK.getINVAKInfoCollection("T6").Single().cAK03, CT.getINVCTInfoCollection("T6", "1").Single().cCT03,
+                     PB.getINVPBInfoCollection("T6").Single().cPB03, TG.getINVTGInfoCollection("", "1").Single(Function(i) i.cTG01 = "T6").cTG03})
+        Assert.Equal({1, 1, 1, 1}, {AK.getINVAKInfoDtab("T6", "1").Rows.Count, CT.getINVCTInfoDtab("T6").Rows.Count, PB.getINVPBInfoDtab("T6", "1").Rows.Count, TG.getINVTGInfoDtab("T6", "1").Rows.Count})
+        Assert.Equal({CustomCommon.ExecResult.Succeed, CustomCommon.ExecResult.Succeed, CustomCommon.ExecResult.Succeed, CustomCommon.ExecResult.Succeed},
+                     {AK.Delete("T6", "1", ReErr), CT.Delete("T6", "1", ReErr), PB.Delete("T6", "1", ReErr), TG.Delete("T6", "1", ReErr)})
+        Assert.Equal(0, PB.getINVPBInfoDtab("T6", "").Rows.Count + TG.getINVTGInfoDtab("T6", "").Rows.Count)
+    End Sub
 End Class

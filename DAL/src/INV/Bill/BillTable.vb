@@ -24,8 +24,8 @@ Namespace INV.Bill
         ''' <summary>
         ''' The rows that Filter, a fragment such as " and cAJ07='x'", leaves.
         ''' </summary>
-        Public Function Find(Of T As New, C As {ObjectCollection(Of T), New})(ByVal Filter As String) As C
-            Return ModelLoader.LoadCollection(Of T, C)(DbHelper.Query("select * from " & Name & " where 1=1 " & Filter))
+        Public Function Find(Of T As New, C As {ObjectCollection(Of T), New})(ByVal Filter As String, ByVal ParamArray Values As Object()) As C
+            Return ModelLoader.LoadCollection(Of T, C)(DbHelper.Query("select * from " & Name & " where 1=1 " & Filter, Values))
         End Function
 
         Public Function ReportDSet(ByVal Sort As String, ByVal Code As String) As DataSet

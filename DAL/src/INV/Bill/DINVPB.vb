@@ -1,22 +1,27 @@
+Imports Model.INV.Bill
 Namespace INV.Bill
+    ''' <summary>
+    ''' PB records in INVPB, keyed by cPB01 and cPB02.
+    ''' </summary>
     Public Class DINVPB
+        Private Shared ReadOnly T As New BillTable("INVPB", "cPB01", "cPB02", False)
         Public Shared Function Create() As DINVPB
             Return New DINVPB
         End Function
-        Public Function Delete(ParamArray Args As Object()) As Object
-            Throw New NotImplementedException("INV documents: AJ, AK, CS, CT, PA, PB, TF and TG work against the database")
+        Public Function Delete(ByVal cPB01 As String, ByVal cPB02 As String, ByRef ReErr As String) As ExecResult
+            Return T.Delete(cPB01, cPB02, ReErr)
         End Function
-        Public Function Insert(ParamArray Args As Object()) As Object
-            Throw New NotImplementedException("INV documents: AJ, AK, CS, CT, PA, PB, TF and TG work against the database")
+        Public Function Insert(ByVal mdl As INVPBInfo, ByRef ReErr As String) As ExecResult
+            Return T.Insert(mdl, ReErr)
         End Function
-        Public Function Update(ParamArray Args As Object()) As Object
-            Throw New NotImplementedException("INV documents: AJ, AK, CS, CT, PA, PB, TF and TG work against the database")
+        Public Function Update(ByVal mdl As INVPBInfo) As ExecResult
+            Return T.Update(mdl, "")
         End Function
-        Public Function getInfoCollection(ParamArray Args As Object()) As Object
-            Throw New NotImplementedException("INV documents: AJ, AK, CS, CT, PA, PB, TF and TG work against the database")
+        Public Function getInfoCollection(ByVal cPB01 As String, ByVal cPB02 As String) As INVPBInfoCollection
+            Return T.Load(Of INVPBInfo, INVPBInfoCollection)(cPB01, cPB02)
         End Function
-        Public Function getInfoDtab(ParamArray Args As Object()) As Object
-            Throw New NotImplementedException("INV documents: AJ, AK, CS, CT, PA, PB, TF and TG work against the database")
+        Public Function getInfoDtab(ByVal cPB01 As String, ByVal cPB02 As String) As DataTable
+            Return T.Rows(cPB01, cPB02)
         End Function
     End Class
 End Namespace
