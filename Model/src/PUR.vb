@@ -25,5 +25,13 @@ Namespace PUR.Request
 End Namespace
 Namespace PUR.Vender
     Public Class VenderInfo
+        Public Property cVenderCode As String
+        Public Property cVenderName As String
+        Public Property iCheckStatus As Short
+        Public Property cTaxType As String
+        Public Property iTax As Decimal
+        Public Property iDeliveryScore As Decimal
+        Public Property iQualityScore As Decimal
+        Public Property cLevel As String
     End Class
 End Namespace

@@ -1,78 +1,136 @@
+Imports DbHelperSQL
+Imports Model.PUR.Vender
 Namespace PUR.Vender
     Public Interface IVender
-        Function GetPurUnitPrice(ParamArray Args As Object()) As Object
-        Function GetUnitPriceXh(ParamArray Args As Object()) As Object
-        Function GetVenderTax(ParamArray Args As Object()) As Object
-        Function GetVenderTaxType(ParamArray Args As Object()) As Object
-        Function GetiUnitPrice(ParamArray Args As Object()) As Object
-        Function UpdateCheckStatus(ParamArray Args As Object()) As Object
-        Function VenderLevel(ParamArray Args As Object()) As Object
-        Function delete(ParamArray Args As Object()) As Object
-        Function deleting(ParamArray Args As Object()) As Object
-        Function getReportDtab(ParamArray Args As Object()) As Object
-        Function getVenderInfoCollection(ParamArray Args As Object()) As Object
-        Function getVenderInfoCollection_Checked(ParamArray Args As Object()) As Object
-        Function getVenderInfoDataTable(ParamArray Args As Object()) As Object
-        Function getVenderInfoDataTable_byVenderCode(ParamArray Args As Object()) As Object
-        Function getVenderInfo_byVenderCode(ParamArray Args As Object()) As Object
-        Function insert(ParamArray Args As Object()) As Object
-        Function update(ParamArray Args As Object()) As Object
+        Function GetPurUnitPrice(ByVal GoodsCode As String, ByVal VenderCode As String) As DataTable
+        Function GetUnitPriceXh() As DataTable
+        Function GetVenderTax(ByVal VenderCode As String) As Decimal
+        Function GetVenderTaxType(ByVal VenderCode As String) As String
+        Function GetiUnitPrice(ByVal GoodsCode As String, ByVal VenderCode As String) As Decimal
+        Function UpdateCheckStatus(ByVal VenderCode As String, ByVal CStatus As CheckStatus, ByRef ReErr As String) As Boolean
+        Function VenderLevel(ByVal DeliveryArea As String, ByVal QualityArea As String, ByVal Filter As String) As Boolean
+        Function delete(ByVal cVenderCode As String, ByRef ReErr As String) As Boolean
+        Function deleting(ByVal cVenderCode As String) As Boolean
+        Function getReportDtab(ByVal Filter As String) As DataTable
+        Function getVenderInfoCollection(ByVal Filter As String) As ObjectCollection(Of VenderInfo)
+        Function getVenderInfoCollection_Checked(ByVal Filter As String) As ObjectCollection(Of VenderInfo)
+        Function getVenderInfoDataTable(ByVal Filter As String) As DataTable
+        Function getVenderInfoDataTable_byVenderCode(ByVal VenderCode As String) As DataTable
+        Function getVenderInfo_byVenderCode(ByVal VenderCode As String) As VenderInfo
+        Function insert(ByVal vi As VenderInfo, ByRef ReErr As String) As Boolean
+        Function update(ByVal vi As VenderInfo) As Boolean
     End Interface
+    ''' <summary>
+    ''' Suppliers in PUR_Vender and their prices in PUR_VenderPrice. A Filter is an SQL condition
+    ''' without a leading "and"; an empty one selects all.
+    ''' </summary>
     Public Class Vender
         Implements IVender
+        Private Const SelectSql As String = "select * from PUR_Vender where "
+        Private Const PriceSql As String = "cVenderCode, cGoodsCode, iUnitPrice, dDate from PUR_VenderPrice where "
         Public Shared Function Create() As Vender
             Return New Vender
         End Function
-        Public Function GetPurUnitPrice(ParamArray Args As Object()) As Object Implements IVender.GetPurUnitPrice
-            Throw New NotImplementedException("INV reports (DReport) and PUR suppliers (VenderInfo) work against the database")
+
+        Private Shared Function Cond(ByVal Filter As String) As String
+            Return If(String.IsNullOrEmpty(Filter), "true", "(" & Filter & ")")
         End Function
-        Public Function GetUnitPriceXh(ParamArray Args As Object()) As Object Implements IVender.GetUnitPriceXh
-            Throw New NotImplementedException("INV reports (DReport) and PUR suppliers (VenderInfo) work against the database")
+
+        ''' <summary>
+        ''' Runs one command; a command that touches no row, or fails, gives False with its reason.
+        ''' </summary>
+        Private Shared Function Run(ByVal Sql As String, ByVal VenderCode As String, ByRef ReErr As String, ByVal ParamArray Values As Object()) As Boolean
+            Try
+                If DbHelper.Execute(Sql, Values) > 0 Then Return True
+                ReErr = "供应商 " & VenderCode & " 不存在！"
+            Catch ex As Exception
+                ReErr = ex.Message
+            End Try
+            Return False
         End Function
-        Public Function GetVenderTax(ParamArray Args As Object()) As Object Implements IVender.GetVenderTax
-            Throw New NotImplementedException("INV reports (DReport) and PUR suppliers (VenderInfo) work against the database")
+
+#Region "供应商"
+        Public Function getVenderInfo_byVenderCode(ByVal VenderCode As String) As VenderInfo Implements IVender.getVenderInfo_byVenderCode
+            Return ModelLoader.LoadFirst(Of VenderInfo)(getVenderInfoDataTable_byVenderCode(VenderCode))
         End Function
-        Public Function GetVenderTaxType(ParamArray Args As Object()) As Object Implements IVender.GetVenderTaxType
-            Throw New NotImplementedException("INV reports (DReport) and PUR suppliers (VenderInfo) work against the database")
+        Public Function getVenderInfoDataTable_byVenderCode(ByVal VenderCode As String) As DataTable Implements IVender.getVenderInfoDataTable_byVenderCode
+            Return DbHelper.Query(SelectSql & "cVenderCode=@p0", VenderCode)
         End Function
-        Public Function GetiUnitPrice(ParamArray Args As Object()) As Object Implements IVender.GetiUnitPrice
-            Throw New NotImplementedException("INV reports (DReport) and PUR suppliers (VenderInfo) work against the database")
+        Public Function getVenderInfoDataTable(ByVal Filter As String) As DataTable Implements IVender.getVenderInfoDataTable
+            Return DbHelper.Query(SelectSql & Cond(Filter) & " order by cVenderCode")
         End Function
-        Public Function UpdateCheckStatus(ParamArray Args As Object()) As Object Implements IVender.UpdateCheckStatus
-            Throw New NotImplementedException("INV reports (DReport) and PUR suppliers (VenderInfo) work against the database")
+        Public Function getVenderInfoCollection(ByVal Filter As String) As ObjectCollection(Of VenderInfo) Implements IVender.getVenderInfoCollection
+            Return ModelLoader.LoadCollection(Of VenderInfo)(getVenderInfoDataTable(Filter))
         End Function
-        Public Function VenderLevel(ParamArray Args As Object()) As Object Implements IVender.VenderLevel
-            Throw New NotImplementedException("INV reports (DReport) and PUR suppliers (VenderInfo) work against the database")
+        ''' <summary>
+        ''' The suppliers whose check status is 已核准.
+        ''' </summary>
+        Public Function getVenderInfoCollection_Checked(ByVal Filter As String) As ObjectCollection(Of VenderInfo) Implements IVender.getVenderInfoCollection_Checked
+            Return getVenderInfoCollection("iCheckStatus=" & CInt(CheckStatus.已核准) & " and " & Cond(Filter))
         End Function
-        Public Function delete(ParamArray Args As Object()) As Object Implements IVender.delete
-            Throw New NotImplementedException("INV reports (DReport) and PUR suppliers (VenderInfo) work against the database")
+        Public Function getReportDtab(ByVal Filter As String) As DataTable Implements IVender.getReportDtab
+            Return DbHelper.Query("select *, case iCheckStatus when 1 then '已核准' when 2 then '尚待核准' when 3 then '不准交易' else '' end as cCheckStatusName from PUR_Vender where " &
+                                  Cond(Filter) & " order by cVenderCode")
         End Function
-        Public Function deleting(ParamArray Args As Object()) As Object Implements IVender.deleting
-            Throw New NotImplementedException("INV reports (DReport) and PUR suppliers (VenderInfo) work against the database")
+
+        Public Function insert(ByVal vi As VenderInfo, ByRef ReErr As String) As Boolean Implements IVender.insert
+            Dim Op As DbOperation = DbHelper.InsertOperation("PUR_Vender", vi)
+            Return Run(Op.Sql, vi.cVenderCode, ReErr, Op.Values)
         End Function
-        Public Function getReportDtab(ParamArray Args As Object()) As Object Implements IVender.getReportDtab
-            Throw New NotImplementedException("INV reports (DReport) and PUR suppliers (VenderInfo) work against the database")
+        Public Function update(ByVal vi As VenderInfo) As Boolean Implements IVender.update
+            Dim Op As DbOperation = DbHelper.UpdateOperation("PUR_Vender", vi, "cVenderCode")
+            Return DbHelper.Execute(Op.Sql, Op.Values) > 0
         End Function
-        Public Function getVenderInfoCollection(ParamArray Args As Object()) As Object Implements IVender.getVenderInfoCollection
-            Throw New NotImplementedException("INV reports (DReport) and PUR suppliers (VenderInfo) work against the database")
+        Public Function delete(ByVal cVenderCode As String, ByRef ReErr As String) As Boolean Implements IVender.delete
+            Return Run("delete from PUR_Vender where cVenderCode=@p0", cVenderCode, ReErr, cVenderCode)
         End Function
-        Public Function getVenderInfoCollection_Checked(ParamArray Args As Object()) As Object Implements IVender.getVenderInfoCollection_Checked
-            Throw New NotImplementedException("INV reports (DReport) and PUR suppliers (VenderInfo) work against the database")
+        Public Function deleting(ByVal cVenderCode As String) As Boolean Implements IVender.deleting
+            Return delete(cVenderCode, "")
         End Function
-        Public Function getVenderInfoDataTable(ParamArray Args As Object()) As Object Implements IVender.getVenderInfoDataTable
-            Throw New NotImplementedException("INV reports (DReport) and PUR suppliers (VenderInfo) work against the database")
+        Public Function UpdateCheckStatus(ByVal VenderCode As String, ByVal CStatus As CheckStatus, ByRef ReErr As String) As Boolean Implements IVender.UpdateCheckStatus
+            Return Run("update PUR_Vender set iCheckStatus=@p0 where cVenderCode=@p1", VenderCode, ReErr, CShort(CStatus), VenderCode)
         End Function
-        Public Function getVenderInfoDataTable_byVenderCode(ParamArray Args As Object()) As Object Implements IVender.getVenderInfoDataTable_byVenderCode
-            Throw New NotImplementedException("INV reports (DReport) and PUR suppliers (VenderInfo) work against the database")
+
+        ''' <summary>
+        ''' Each area lists the lowest scores of the levels A, B, C, ... from the best, split by
+        ''' commas ("90,80,60"); a score under them all takes the next letter. A supplier's level is
+        ''' the worse of its delivery and quality levels. True when a supplier was rated.
+        ''' </summary>
+        Public Function VenderLevel(ByVal DeliveryArea As String, ByVal QualityArea As String, ByVal Filter As String) As Boolean Implements IVender.VenderLevel
+            Return DbHelper.Execute("update PUR_Vender set cLevel=chr(65+greatest(" &
+                "(select count(*) from unnest(string_to_array(@p0,',')::numeric[]) b where iDeliveryScore<b)," &
+                "(select count(*) from unnest(string_to_array(@p1,',')::numeric[]) b where iQualityScore<b))::int) where " & Cond(Filter),
+                DeliveryArea, QualityArea) > 0
         End Function
-        Public Function getVenderInfo_byVenderCode(ParamArray Args As Object()) As Object Implements IVender.getVenderInfo_byVenderCode
-            Throw New NotImplementedException("INV reports (DReport) and PUR suppliers (VenderInfo) work against the database")
+
+        Public Function GetVenderTaxType(ByVal VenderCode As String) As String Implements IVender.GetVenderTaxType
+            Return CStr(DbHelper.ExecuteScalar("select cTaxType from PUR_Vender where cVenderCode=@p0", VenderCode))
         End Function
-        Public Function insert(ParamArray Args As Object()) As Object Implements IVender.insert
-            Throw New NotImplementedException("INV reports (DReport) and PUR suppliers (VenderInfo) work against the database")
+        Public Function GetVenderTax(ByVal VenderCode As String) As Decimal Implements IVender.GetVenderTax
+            Return CDec(If(DbHelper.ExecuteScalar("select iTax from PUR_Vender where cVenderCode=@p0", VenderCode), 0D))
         End Function
-        Public Function update(ParamArray Args As Object()) As Object Implements IVender.update
-            Throw New NotImplementedException("INV reports (DReport) and PUR suppliers (VenderInfo) work against the database")
+#End Region
+
+#Region "单价表"
+        ''' <summary>
+        ''' The latest price of the goods from the supplier, 0 when there is none.
+        ''' </summary>
+        Public Function GetiUnitPrice(ByVal GoodsCode As String, ByVal VenderCode As String) As Decimal Implements IVender.GetiUnitPrice
+            Dim Dtab As DataTable = GetPurUnitPrice(GoodsCode, VenderCode)
+            Return If(Dtab.Rows.Count = 0, 0D, CDec(Dtab.Rows(0)("iUnitPrice")))
         End Function
+        ''' <summary>
+        ''' The prices of the goods from the supplier, the latest first.
+        ''' </summary>
+        Public Function GetPurUnitPrice(ByVal GoodsCode As String, ByVal VenderCode As String) As DataTable Implements IVender.GetPurUnitPrice
+            Return DbHelper.Query("select " & PriceSql & "cGoodsCode=@p0 and cVenderCode=@p1 order by dDate desc", GoodsCode, VenderCode)
+        End Function
+        ''' <summary>
+        ''' The latest price of each supplier and goods.
+        ''' </summary>
+        Public Function GetUnitPriceXh() As DataTable Implements IVender.GetUnitPriceXh
+            Return DbHelper.Query("select distinct on (cVenderCode, cGoodsCode) " & PriceSql & "true order by cVenderCode, cGoodsCode, dDate desc")
+        End Function
+#End Region
     End Class
 End Namespace
