@@ -38,9 +38,9 @@ CREATE TABLE INV_Stock (cGoodsCode varchar(30), cStockCode varchar(20), iNum num
 -- INV base settings
 
 -- INV reports
--- PL documents: lines of goods (cGoodsCode) issued from a stock (cStockCode); iState 1 when checked.
-CREATE TABLE INVPL (cPL01 varchar(10), cPL03 varchar(30), dPL06 date, cGoodsCode varchar(30), cStockCode varchar(20),
-    iNum numeric(18,4) NOT NULL DEFAULT 0, iPrice numeric(18,6) NOT NULL DEFAULT 0, iState int NOT NULL DEFAULT 0);
+-- PL documents: one row per line, issuing iQty of goods cGoodsCode from stock cStockCode.
+CREATE TABLE INVPL (cPL01 varchar(10), cPL03 varchar(30), dPL06 timestamp, cGoodsCode varchar(30), cStockCode varchar(20),
+    iQty numeric(18,4));
 
 -- PUR
 -- Suppliers: iCheckStatus holds CustomCommon.CheckStatus; cLevel the rating VenderLevel gives from the

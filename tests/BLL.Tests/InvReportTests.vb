@@ -7,21 +7,24 @@ Public Class InvReportTests
     Private Const Mine As String = "cGoodsCode like 'RT-%'"
 
     ''' <summary>
-    ''' RT-G1 in S1: PA 50 (Jan 10) and 40 (Mar 1), TF -30, PL -5, AJ +15, 70 in stock; RT-G2: PA 5 and PL 5,
-    ''' none left; RT-G3: a stock row of 0 and no movement. Lines of the documents' kinds not yet in
-    ''' the schema go into tables of the columns the reports read.
+    ''' RT-G1 (price 2): PA 30 and 20 into S1, TF 10 from S1 to S2, AJ +40 (Jan 10) and +15 (Mar 20),
+    ''' PL 5 (Mar 15): 90 in S1, 10 in S2; RT-G2: PA 5 and PL 5, none left; RT-G3: a stock row of 0.
+    ''' The tables read that the schema does not hold yet are made with the columns read.
     ''' </summary>
     Private Shared ReadOnly Data As New Lazy(Of Boolean)(
         Function()
-            Dim Docs = {({"PA", "01", "03"}), ({"TF", "01", "03"}), ({"AJ", "01", "02"}), ({"CS", "01", "03"})}
-            For Each d In Docs
-                DbHelper.Execute(String.Format("create table if not exists INV{0} (c{0}{1} text, c{0}{2} text, d{0}06 date, cGoodsCode text, cStockCode text, iNum numeric, iPrice numeric, iState int)", d(0), d(1), d(2)))
-            Next
-            DbHelper.Execute("insert into INVPA values ('PA','PA-1','2026-01-10','RT-G1','S1',50,2,1),('PA','PA-2','2026-03-01','RT-G1','S1',40,4,1),('PA','PA-3','2026-03-02','RT-G1','S1',99,1,0)," &
-                "('PA','PA-4','2026-01-05','RT-G2','S1',5,1,1); insert into INVTF values ('TF','TF-1','2026-03-10','RT-G1','S1',30,5,1);" &
-                "insert into INVPL values ('PL','PL-1','2026-03-15','RT-G1','S1',5,5,1),('PL','PL-2','2026-01-06','RT-G2','S1',5,1,1);" &
-                "insert into INVAJ values ('AJ','AJ-1','2026-03-20','RT-G1','S1',15,0,1); insert into INVCS values ('CS','CS-1','2026-03-20','RT-G1','S1',70,0,1);" &
-                "insert into INV_Stock values ('RT-G1','S1',70),('RT-G2','S1',0),('RT-G3','S1',0)")
+            DbHelper.Execute("create table if not exists INVMA (cMA06 text, iPrice numeric); create table if not exists INVPA (cPA01 text, cPA03 text, cGoodsCode text, cStockCode text, iQty numeric);" &
+                "create table if not exists INVTF (cTF01 text, cTF03 text, cGoodsCode text, cStockCode text, cInStockCode text, iQty numeric);" &
+                "create table if not exists INVAJ (cAJ01 text, cAJ02 text, dAJ06 date, iState int, cGoodsCode text, cStockCode text, iQty numeric);" &
+                "create table if not exists INVCS (cCS01 text, cCS03 text, dCS06 date, cGoodsCode text, cStockCode text, iQty numeric);" &
+                "insert into INVMA (cMA06, iPrice) values ('RT-G1',2),('RT-G2',1),('RT-G3',1);" &
+                "insert into INVPA (cPA01, cPA03, cGoodsCode, cStockCode, iQty) values ('PA','PA-1','RT-G1','S1',30),('PA','PA-2','RT-G1','S1',20),('PA','PA-3','RT-G2','S1',5);" &
+                "insert into INVTF (cTF01, cTF03, cGoodsCode, cStockCode, cInStockCode, iQty) values ('TF','TF-1','RT-G1','S1','S2',10);" &
+                "insert into INVAJ (cAJ01, cAJ02, dAJ06, iState, cGoodsCode, cStockCode, iQty) values ('AJ','AJ-1','2026-03-20',1,'RT-G1','S1',15),('AJ','AJ-2','2026-01-10',1,'RT-G1','S1',40)," &
+                "('AJ','AJ-3','2026-03-20',0,'RT-G1','S1',99),('AJ','AJ-4','2026-03-20',1,null,null,null);" &
+                "insert into INVPL values ('PL','PL-1','2026-03-15','RT-G1','S1',5),('PL','PL-2','2026-01-06','RT-G2','S1',5);" &
+                "insert into INVCS (cCS01, cCS03, dCS06, cGoodsCode, cStockCode, iQty) values ('CS','CS-1','2026-03-20','RT-G1','S1',3);" &
+                "insert into INV_Stock values ('RT-G1','S1',90),('RT-G1','S2',10),('RT-G2','S1',0),('RT-G3','S1',0)")
             Return True
         End Function)
 
@@ -40,32 +43,34 @@ Public Class InvReportTests
 
     <Fact>
     Public Sub DocumentDetailsAddUpToSummaries()
-        Assert.Equal({50D, 40D}, Col(Bll.getINVPADReportDtab(G1), "iNum"))
-        Assert.Equal({90D}, Col(Bll.getINVPASReportDtab(G1), "iNum"))
-        Assert.Equal(Col(Bll.getINVAJDReportDtab(Mine), "iNum").Sum(), Col(Bll.getINVAJSReportDtab(Mine), "iNum").Sum())
-        Assert.Equal({30D, 70D, 5D}, {Bll.getINVTFDReportDtab(G1), Bll.getINVCSDReportDtab(G1), Bll.getINVPLDReportDtab(G1)}.Select(Function(t) Col(t, "iNum").Single()))
+        Assert.Equal({30D, 20D}, Col(Bll.getINVPADReportDtab(G1), "iNum"))
+        Assert.Equal({50D, 100D}, {"iNum", "iMoney"}.Select(Function(c) Col(Bll.getINVPASReportDtab(G1), c).Single()))
+        Assert.Equal({40D, 15D}, Col(Bll.getINVAJDReportDtab(G1), "iNum"))
+        Assert.Equal({55D}, Col(Bll.getINVAJSReportDtab(G1), "iNum"))
+        Assert.Equal({-10D, 10D}, Col(Bll.getINVTFDReportDtab(G1), "iQty"))
+        Assert.Equal({3D, 5D}, {Bll.getINVCSDReportDtab(G1), Bll.getINVPLDReportDtab(G1)}.Select(Function(t) Col(t, "iNum").Single()))
     End Sub
 
     <Fact>
     Public Sub AgeingPutsStockInItsBand()
-        Assert.Equal({70D}, Col(Bll.getDWHstockDtab(G1), "iNum"))
+        Assert.Equal({90D, 10D}, Col(Bll.getDWHstockDtab(G1), "iNum"))
         Dim Dtab As DataTable = Bll.getStockAgingReportDtab(Mine, #3/31/2026#, "30,60", 0, False)
         Assert.Equal({"RT-G1"}, Goods(Dtab))
-        Assert.Equal({70D, 55D, 0D, 15D}, {"iNum", "iNum1", "iNum2", "iNum3"}.Select(Function(c) Col(Dtab, c).Single()))
+        Assert.Equal({90D, 15D, 0D, 75D}, {"iNum", "iNum1", "iNum2", "iNum3"}.Select(Function(c) Col(Dtab, c)(0)))
         Assert.False(Dtab.Columns.Contains("iMoney"))
-        Dim Months As DataTable = Bll.getStockAgingReportDtab(G1, #3/31/2026#, "1,2", 1, True)
-        Assert.Equal({55D, 15D, 0D, 173D}, {"iNum1", "iNum2", "iNum3", "iMoney"}.Select(Function(c) Math.Round(Col(Months, c).Single())))
+        Dim Months As DataTable = Bll.getStockAgingReportDtab(G1 & " and cStockCode='S1'", #3/31/2026#, "1,2", 1, True)
+        Assert.Equal({15D, 40D, 35D, 180D}, {"iNum1", "iNum2", "iNum3", "iMoney"}.Select(Function(c) Col(Months, c).Single()))
     End Sub
 
     <Fact>
     Public Sub LedgerFlagsDropWhatTheyName()
         Dim Full As DataTable = Bll.getstocksubsidiaryReportDtab(Mine, True, True, True)
         Assert.Equal({"RT-G1", "RT-G2"}, Goods(Full))
-        Assert.Equal({50D, 90D, 60D, 55D, 70D, 70D}, Col(Full, "iBalance").Take(6))
-        Assert.Equal("结余", Full.Rows(5)("cKind"))
+        Assert.Equal({30D, 50D, 40D, 80D, 75D, 90D, 90D}, Col(Full, "iBalance").Take(7))
+        Assert.Equal("结余", Full.Rows(6)("cKind"))
         Dim Bare As DataTable = Bll.getstocksubsidiaryReportDtab(Mine, False, False, False)
         Assert.Equal({"RT-G1"}, Goods(Bare))
-        Assert.Equal(5, Bare.Rows.Count)
+        Assert.Equal(7, Bare.Rows.Count)
         Assert.False(Bare.Columns.Contains("iPrice"))
     End Sub
 
@@ -73,21 +78,25 @@ Public Class InvReportTests
     Public Sub StatisticsCountThePeriod()
         Dim Dtab As DataTable = Bll.getINVtabDtab(Mine, "", "2026-03-01", "2026-03-31", True, True, True, True)
         Assert.Equal({"RT-G1", "RT-G2", "RT-G3"}, Goods(Dtab))
-        Assert.Equal({50D, 55D, 35D, 70D}, {"iBeginNum", "iInNum", "iOutNum", "iEndNum"}.Select(Function(c) Col(Dtab, c)(0)))
-        Dim Bare As DataTable = Bll.getINVtabDtab(Mine, "cStockCode", "2026-03-01", "2026-03-31", False, False, False, False)
-        Assert.Equal({5D}, Col(Bare, "iOutNum"))
+        Assert.Equal({80D, 15D, 5D, 90D, 180D}, {"iBeginNum", "iInNum", "iOutNum", "iEndNum", "iEndMoney"}.Select(Function(c) Col(Dtab, c)(0)))
+        Dim Bare As DataTable = Bll.getINVtabDtab(Mine, "", "2026-03-01", "2026-03-31", True, False, False, False)
+        Assert.Equal({"RT-G1"}, Goods(Bare))
         Assert.False(Bare.Columns.Contains("iInMoney"))
+        Assert.Equal({90D, 10D}, Col(Bll.getINVtabDtab(Mine, "cStockCode", "2026-03-01", "2026-03-31", False, False, True, True), "iEndNum"))
         Dim Stat As DataTable = Bll.getStockStatAnalysisReportDtab(G1, False, True)
-        Assert.Equal({90D, -30D, 15D, -5D, 70D, 85D}, {"iPANum", "iTFNum", "iAJNum", "iPLNum", "iNum", "iMoney"}.Select(Function(c) Col(Stat, c).Single()))
+        Assert.Equal({50D, 0D, 55D, -5D, 100D, 200D}, {"iPANum", "iTFNum", "iAJNum", "iPLNum", "iNum", "iMoney"}.Select(Function(c) Col(Stat, c).Single()))
+        Assert.Equal({-10D, 10D}, Col(Bll.getStockStatAnalysisReportDtab(G1, True, False), "iTFNum"))
     End Sub
 
     <Fact>
     Public Sub SlowMovingAndGoodsDetail()
-        Assert.Equal({"RT-G2", "RT-G3"}, Goods(Bll.getStockPrimnessReportDtab(Mine, True, False, "I", 1, "2026-03-31")))
-        Assert.Empty(Goods(Bll.getStockPrimnessReportDtab(Mine, False, True, "", 1, "2026-03-31")))
+        Assert.Equal({"RT-G1", "RT-G2", "RT-G3"}, Goods(Bll.getStockPrimnessReportDtab(Mine, True, False, "I", 1, "2026-03-31")))
+        Dim Slow As DataTable = Bll.getStockPrimnessReportDtab(Mine, False, True, "", 1, "2026-03-31")
+        Assert.Equal({"S2"}, Slow.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("cStockCode"))))
+        Assert.Equal({20D}, Col(Slow, "iMoney"))
         Dim Mx As DataTable = Bll.getStockMxReportDtab(Mine, "2026-03-01", True, False)
         Assert.Equal({"RT-G1"}, Goods(Mx))
-        Assert.Equal({50D, 90D, 60D, 55D, 70D}, Col(Mx, "iBalance"))
+        Assert.Equal({80D, 75D, 90D, 10D}, Col(Mx, "iBalance"))
         Assert.Equal({"RT-G1", "RT-G2", "RT-G3"}, Goods(Bll.getStockMxReportDtab(Mine, "2026-03-01", False, True)))
     End Sub
 End Class

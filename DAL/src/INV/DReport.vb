@@ -1,26 +1,30 @@
 Imports DbHelperSQL
 Namespace INV
     ''' <summary>
-    ''' The stock reports. They read the checked (iState=1) lines of the INV documents as movements:
-    ''' cKind, cOrderSort, cOrderCode, dDate, cGoodsCode, cStockCode, iNum, iPrice, iMoney as written,
-    ''' iQty and iAmt signed as they move stock (PA and AJ in, TF and PL out, CS none). A balance at a
-    ''' date is INV_Stock less the movements after it; amounts of balances use the goods' average
-    ''' receipt price. A Filter is an SQL condition on the report's row columns, "" for all.
+    ''' The stock reports. They read the INV documents' lines (rows with goods) as movements: cKind,
+    ''' cOrderSort, cOrderCode, dDate, cGoodsCode, cStockCode, iNum as written and iQty signed as it
+    ''' moves stock (PA and AJ in, PL out, TF out of cStockCode and into cInStockCode, CS none), with
+    ''' the item's price INVMA.iPrice and the amounts iMoney (of iNum) and iAmt (of iQty). AJ lines
+    ''' count once checked (iState not 0); PA and TF lines carry no date. A balance at a date is
+    ''' INV_Stock less the movements after it. A Filter is an SQL condition on the report's row
+    ''' columns, "" for all.
     ''' </summary>
     Public Class DReport
-        Private Shared ReadOnly Docs As New Dictionary(Of String, String()) From {
-            {"PA", {"cPA01", "cPA03", "dPA06", "1"}}, {"TF", {"cTF01", "cTF03", "dTF06", "-1"}},
-            {"AJ", {"cAJ01", "cAJ02", "dAJ06", "1"}}, {"PL", {"cPL01", "cPL03", "dPL06", "-1"}},
-            {"CS", {"cCS01", "cCS03", "dCS06", "0"}}}
+        ''' <summary>
+        ''' Of each document table: kind, sort, code, date, stock, sign and the lines counted.
+        ''' </summary>
+        Private Shared ReadOnly Docs As String()() = {
+            ({"PA", "cPA01", "cPA03", "null", "cStockCode", "1", "true"}), ({"TF", "cTF01", "cTF03", "null", "cStockCode", "-1", "true"}),
+            ({"TF", "cTF01", "cTF03", "null", "cInStockCode", "1", "true"}), ({"AJ", "cAJ01", "cAJ02", "dAJ06", "cStockCode", "1", "iState<>0"}),
+            ({"PL", "cPL01", "cPL03", "dPL06", "cStockCode", "-1", "true"}), ({"CS", "cCS01", "cCS03", "dCS06", "cStockCode", "0", "true"})}
         Private Shared ReadOnly StockKinds As String() = {"PA", "TF", "AJ", "PL"}
         Private Const Pair As String = "cGoodsCode, cStockCode"
         ''' <summary>
-        ''' u: the stock rows (iCur, cKind '') and the movements; c: the average receipt price.
+        ''' u: the stock rows (iCur, cKind '') and the movements; c: the items' prices.
         ''' </summary>
         Private Const Base As String = "), u as (select " & Pair & ", iNum as iCur, null::date as dDate, ''::text as cKind, ''::text as cOrderSort, ''::text as cOrderCode, " &
             "0::numeric as iQty, 0::numeric as iAmt, null::numeric as iPrice, 0::numeric as iMoney from INV_Stock union all select " & Pair &
-            ", 0, dDate, cKind, cOrderSort, cOrderCode, iQty, iAmt, iPrice, iMoney from m), c as (select cGoodsCode, coalesce(sum(iAmt)/nullif(sum(iQty),0),0) as iCost " &
-            "from m where iQty>0 group by cGoodsCode)"
+            ", 0, dDate, cKind, cOrderSort, cOrderCode, iQty, iAmt, iPrice, iMoney from m), c as (select cMA06 as cGoodsCode, iPrice as iCost from INVMA)"
         ''' <summary>
         ''' l: the movement lines with iIn, iOut and the balance after each (iBalance), in order (iRow).
         ''' </summary>
@@ -37,8 +41,10 @@ Namespace INV
         End Function
 
         Private Shared Function Moves(ByVal Kinds As IEnumerable(Of String)) As String
-            Return String.Join(" union all ", Kinds.Select(Function(k) String.Format("select '{0}'::text as cKind, {1}::text as cOrderSort, {2}::text as cOrderCode, {3}::date as dDate, " &
-                "cGoodsCode, cStockCode, iNum, iPrice, iNum*iPrice as iMoney, {4}*iNum as iQty, {4}*iNum*iPrice as iAmt from INV{0} where iState=1", k, Docs(k)(0), Docs(k)(1), Docs(k)(2), Docs(k)(3))))
+            Return "select t.*, coalesce(g.iPrice,0) as iPrice, t.iNum*coalesce(g.iPrice,0) as iMoney, t.iQty*coalesce(g.iPrice,0) as iAmt from (" &
+                String.Join(" union all ", Docs.Where(Function(d) Kinds.Contains(d(0))).Select(Function(d) String.Format("select '{0}'::text as cKind, {1}::text as cOrderSort, " &
+                "{2}::text as cOrderCode, {3}::date as dDate, cGoodsCode::text, {4}::text as cStockCode, iQty as iNum, {5}*iQty as iQty from INV{0} where cGoodsCode is not null and {6}", d))) &
+                ") t left join INVMA g on g.cMA06=t.cGoodsCode"
         End Function
 
         Private Shared Function WithBase(Optional ByVal Kinds As IEnumerable(Of String) = Nothing) As String
@@ -118,13 +124,13 @@ Namespace INV
         ''' <summary>
         ''' The opening (iBeginNum), in, out and closing (iEndNum) quantities of StartDate to EndDate,
         ''' a row for each value of the column PringType names (cGoodsCode when ""), with PrintDetails
-        ''' one for each goods and stock. SALBool counts the TF documents' issues; PrintZreo keeps the
-        ''' rows that are all 0.
+        ''' one for each goods and stock; PrintZreo keeps the rows that are all 0. SALBool would add the
+        ''' sales issues, which no stock table here holds.
         ''' </summary>
         Public Function getINVtabDtab(ByVal Filter As String, ByVal PringType As String, ByVal StartDate As String, ByVal EndDate As String, ByVal PrintDetails As Boolean,
                                       ByVal PrintPrice As Boolean, ByVal SALBool As Boolean, ByVal PrintZreo As Boolean) As DataTable
             Dim Group As String = If(PrintDetails, Pair, If(PringType = "", "cGoodsCode", PringType))
-            Dim Counted As String = "dDate between @p0::date and @p1::date" & If(SALBool, "", " and cKind<>'TF'")
+            Const Counted As String = "dDate between @p0::date and @p1::date"
             Return DbHelper.Query(WithBase() & ", p as (select " & Pair & ", sum(iCur) - sum(case when dDate >= @p0::date then iQty else 0 end) as iBeginNum" &
                 ", sum(case when iQty>0 and " & Counted & " then iQty else 0 end) as iInNum, sum(case when iQty<0 and " & Counted & " then -iQty else 0 end) as iOutNum" &
                 ", sum(iCur) - sum(case when dDate > @p1::date then iQty else 0 end) as iEndNum, sum(case when iQty>0 and " & Counted & " then iAmt else 0 end) as iInMoney" &
