@@ -48,6 +48,3 @@ CREATE TABLE INVPL (cPL01 varchar(10), cPL03 varchar(30), dPL06 timestamp, cGood
 CREATE TABLE PUR_Vender (cVenderCode varchar(20) PRIMARY KEY, cVenderName varchar(100), iCheckStatus smallint NOT NULL DEFAULT 0,
     cTaxType varchar(20), iTax numeric(18,4) NOT NULL DEFAULT 0, iDeliveryScore numeric(18,4) NOT NULL DEFAULT 0,
     iQualityScore numeric(18,4) NOT NULL DEFAULT 0, cLevel varchar(2));
--- Purchase prices of goods by supplier, by date.
-CREATE TABLE PUR_VenderPrice (cVenderCode varchar(20), cGoodsCode varchar(30), iUnitPrice numeric(18,6) NOT NULL, dDate date NOT NULL,
-    PRIMARY KEY (cVenderCode, cGoodsCode, dDate));

@@ -67,12 +67,14 @@ Public Class VenderTests
     End Sub
 
     <Fact>
-    Public Sub UnitPriceIsTheLatestOfThePair()
-        DbHelper.Execute("insert into PUR_VenderPrice values ('VT-P','G1',10,'2026-01-01'),('VT-P','G1',12,'2026-03-01'),('VT-P','G2',5,'2026-02-01')")
+    Public Sub UnitPriceIsTheOneInEffectForThePair()
+        DbHelper.Execute("create table if not exists INVMA_Price (cGoodsCode text, cCode text, bSale boolean, iUnitPrice numeric, dStart date);" &
+            "insert into INVMA_Price (cGoodsCode, cCode, bSale, iUnitPrice, dStart) values ('G1','VT-P',false,10,'2026-01-01'),('G1','VT-P',false,12,'2026-03-01')," &
+            "('G1','VT-P',false,20,'2999-01-01'),('G1','VT-P',true,30,'2026-03-02'),('G2','VT-P',false,5,'2026-02-01')")
         Assert.Equal(12D, Bll.GetiUnitPrice("G1", "VT-P"))
         Assert.Equal(0D, Bll.GetiUnitPrice("G9", "VT-P"))
-        Assert.Equal(2, Bll.GetPurUnitPrice("G1", "VT-P").Rows.Count)
-        Dim Latest = Bll.GetUnitPriceXh().Select("cVenderCode='VT-P'")
+        Assert.Equal(3, Bll.GetPurUnitPrice("G1", "VT-P").Rows.Count)
+        Dim Latest = Bll.GetUnitPriceXh().Select("cCode='VT-P'")
         Assert.Equal({12D, 5D}, Latest.Select(Function(r) CDec(r("iUnitPrice"))))
     End Sub
 End Class

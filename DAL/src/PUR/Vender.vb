@@ -21,13 +21,14 @@ Namespace PUR.Vender
         Function update(ByVal vi As VenderInfo) As Boolean
     End Interface
     ''' <summary>
-    ''' Suppliers in PUR_Vender and their prices in PUR_VenderPrice. A Filter is an SQL condition
-    ''' without a leading "and"; an empty one selects all.
+    ''' Suppliers in PUR_Vender; their prices are the items' prices not for sale (INVMA_Price), cCode
+    ''' naming the supplier. A Filter is an SQL condition without a leading "and"; an empty one
+    ''' selects all.
     ''' </summary>
     Public Class Vender
         Implements IVender
         Private Const SelectSql As String = "select * from PUR_Vender where "
-        Private Const PriceSql As String = "cVenderCode, cGoodsCode, iUnitPrice, dDate from PUR_VenderPrice where "
+        Private Const PriceSql As String = " INVMA_Price where not bSale and "
         Public Shared Function Create() As Vender
             Return New Vender
         End Function
@@ -113,23 +114,22 @@ Namespace PUR.Vender
 
 #Region "单价表"
         ''' <summary>
-        ''' The latest price of the goods from the supplier, 0 when there is none.
+        ''' The supplier's price of the goods in effect today, 0 when there is none.
         ''' </summary>
         Public Function GetiUnitPrice(ByVal GoodsCode As String, ByVal VenderCode As String) As Decimal Implements IVender.GetiUnitPrice
-            Dim Dtab As DataTable = GetPurUnitPrice(GoodsCode, VenderCode)
-            Return If(Dtab.Rows.Count = 0, 0D, CDec(Dtab.Rows(0)("iUnitPrice")))
+            Return CDec(If(DbHelper.ExecuteScalar("select iUnitPrice from" & PriceSql & "cGoodsCode=@p0 and cCode=@p1 and dStart<=current_date order by dStart desc limit 1", GoodsCode, VenderCode), 0D))
         End Function
         ''' <summary>
-        ''' The prices of the goods from the supplier, the latest first.
+        ''' The supplier's prices of the goods, the latest first.
         ''' </summary>
         Public Function GetPurUnitPrice(ByVal GoodsCode As String, ByVal VenderCode As String) As DataTable Implements IVender.GetPurUnitPrice
-            Return DbHelper.Query("select " & PriceSql & "cGoodsCode=@p0 and cVenderCode=@p1 order by dDate desc", GoodsCode, VenderCode)
+            Return DbHelper.Query("select * from" & PriceSql & "cGoodsCode=@p0 and cCode=@p1 order by dStart desc", GoodsCode, VenderCode)
         End Function
         ''' <summary>
-        ''' The latest price of each supplier and goods.
+        ''' The price in effect today of each supplier and goods.
         ''' </summary>
         Public Function GetUnitPriceXh() As DataTable Implements IVender.GetUnitPriceXh
-            Return DbHelper.Query("select distinct on (cVenderCode, cGoodsCode) " & PriceSql & "true order by cVenderCode, cGoodsCode, dDate desc")
+            Return DbHelper.Query("select distinct on (cCode, cGoodsCode) * from" & PriceSql & "dStart<=current_date order by cCode, cGoodsCode, dStart desc")
         End Function
 #End Region
     End Class
