@@ -47,8 +47,8 @@ Namespace INV
                 ") t left join INVMA g on g.cMA06=t.cGoodsCode"
         End Function
 
-        Private Shared Function WithBase(Optional ByVal Kinds As IEnumerable(Of String) = Nothing) As String
-            Return "with m as (" & Moves(If(Kinds, StockKinds)) & Base
+        Private Shared Function WithBase() As String
+            Return "with m as (" & Moves(StockKinds) & Base
         End Function
 
         Private Shared Function Columns(ByVal Names As String, ByVal Show As Boolean) As String
