@@ -3,28 +3,26 @@ Imports BLL.INV
 
 Public Class InvReportTests
     Private ReadOnly Bll As Report = Report.Create()
-    Private Const G1 As String = "cGoodsCode='RT-G1'"
-    Private Const Mine As String = "cGoodsCode like 'RT-%'"
+    Private Const G1 As String = "cGoodsCode='RG1'"
+    Private Const Mine As String = "cGoodsCode like 'RG_'", M1 As String = "2026-03-01", M31 As String = "2026-03-31"
 
     ''' <summary>
-    ''' RT-G1 (price 2): PA 30 and 20 into S1, TF 10 from S1 to S2, AJ +40 (Jan 10) and +15 (Mar 20),
-    ''' PL 5 (Mar 15): 90 in S1, 10 in S2; RT-G2: PA 5 and PL 5, none left; RT-G3: a stock row of 0.
-    ''' The tables read that the schema does not hold yet are made with the columns read.
+    ''' RG1 (price 2): PA 30 and 20 into S1, TF 10 from S1 to S2, AJ +40 (Jan 10) and +15 (Mar 20), PL 5
+    ''' (Mar 15): 90 in S1, 10 in S2; RG2: PA 5, PL 5; RG3: 0. Tables not yet in the schema are made.
     ''' </summary>
     Private Shared ReadOnly Data As New Lazy(Of Boolean)(
         Function()
-            DbHelper.Execute("create table if not exists INVMA (cMA06 text, iPrice numeric); create table if not exists INVPA (cPA01 text, cPA03 text, cGoodsCode text, cStockCode text, iQty numeric);" &
-                "create table if not exists INVTF (cTF01 text, cTF03 text, cGoodsCode text, cStockCode text, cInStockCode text, iQty numeric);" &
-                "create table if not exists INVAJ (cAJ01 text, cAJ02 text, dAJ06 date, iState int, cGoodsCode text, cStockCode text, iQty numeric);" &
-                "create table if not exists INVCS (cCS01 text, cCS03 text, dCS06 date, cGoodsCode text, cStockCode text, iQty numeric);" &
-                "insert into INVMA (cMA06, iPrice) values ('RT-G1',2),('RT-G2',1),('RT-G3',1);" &
-                "insert into INVPA (cPA01, cPA03, cGoodsCode, cStockCode, iQty) values ('PA','PA-1','RT-G1','S1',30),('PA','PA-2','RT-G1','S1',20),('PA','PA-3','RT-G2','S1',5);" &
-                "insert into INVTF (cTF01, cTF03, cGoodsCode, cStockCode, cInStockCode, iQty) values ('TF','TF-1','RT-G1','S1','S2',10);" &
-                "insert into INVAJ (cAJ01, cAJ02, dAJ06, iState, cGoodsCode, cStockCode, iQty) values ('AJ','AJ-1','2026-03-20',1,'RT-G1','S1',15),('AJ','AJ-2','2026-01-10',1,'RT-G1','S1',40)," &
-                "('AJ','AJ-3','2026-03-20',0,'RT-G1','S1',99),('AJ','AJ-4','2026-03-20',1,null,null,null);" &
-                "insert into INVPL values ('PL','PL-1','2026-03-15','RT-G1','S1',5),('PL','PL-2','2026-01-06','RT-G2','S1',5);" &
-                "insert into INVCS (cCS01, cCS03, dCS06, cGoodsCode, cStockCode, iQty) values ('CS','CS-1','2026-03-20','RT-G1','S1',3);" &
-                "insert into INV_Stock values ('RT-G1','S1',90),('RT-G1','S2',10),('RT-G2','S1',0),('RT-G3','S1',0)")
+            Const L As String = "cGoodsCode text, cStockCode text, iQty numeric);", K As String = "cGoodsCode, cStockCode, iQty) values "
+            DbHelper.Execute("create table if not exists INVMA (cMA06 text, iPrice numeric); create table if not exists INVPA (cPA01 text, cPA03 text, " & L &
+                "create table if not exists INVTF (cTF01 text, cTF03 text, cInStockCode text, " & L & "create table if not exists INVAJ (cAJ01 text, cAJ02 text, dAJ06 date, iState int, " & L &
+                "create table if not exists INVCS (cCS01 text, cCS03 text, dCS06 date, " & L & "insert into INVMA (cMA06, iPrice) values ('RG1',2),('RG2',1),('RG3',1);" &
+                "insert into INVPA (cPA01, cPA03, " & K & "('PA','PA-1','RG1','S1',30),('PA','PA-2','RG1','S1',20),('PA','PA-3','RG2','S1',5);" &
+                "insert into INVTF (cTF01, cTF03, cInStockCode, " & K & "('TF','TF-1','S2','RG1','S1',10);" &
+                "insert into INVAJ (cAJ01, cAJ02, dAJ06, iState, " & K & "('AJ','AJ-1','2026-03-20',1,'RG1','S1',15),('AJ','AJ-2','2026-01-10',1,'RG1','S1',40)," &
+                "('AJ','AJ-3','2026-03-20',0,'RG1','S1',99),('AJ','AJ-4','2026-03-20',1,null,null,null);" &
+                "insert into INVPL values ('PL','PL-1','2026-03-15','RG1','S1',5),('PL','PL-2','2026-01-06','RG2','S1',5);" &
+                "insert into INVCS (cCS01, cCS03, dCS06, " & K & "('CS','CS-1','2026-03-20','RG1','S1',3);" &
+                "insert into INV_Stock values ('RG1','S1',90),('RG1','S2',10),('RG2','S1',0),('RG3','S1',0)")
             Return True
         End Function)
 
@@ -55,7 +53,7 @@ Public Class InvReportTests
     Public Sub AgeingPutsStockInItsBand()
         Assert.Equal({90D, 10D}, Col(Bll.getDWHstockDtab(G1), "iNum"))
         Dim Dtab As DataTable = Bll.getStockAgingReportDtab(Mine, #3/31/2026#, "30,60", 0, False)
-        Assert.Equal({"RT-G1"}, Goods(Dtab))
+        Assert.Equal({"RG1"}, Goods(Dtab))
         Assert.Equal({90D, 15D, 0D, 75D}, {"iNum", "iNum1", "iNum2", "iNum3"}.Select(Function(c) Col(Dtab, c)(0)))
         Assert.False(Dtab.Columns.Contains("iMoney"))
         Dim Months As DataTable = Bll.getStockAgingReportDtab(G1 & " and cStockCode='S1'", #3/31/2026#, "1,2", 1, True)
@@ -65,24 +63,24 @@ Public Class InvReportTests
     <Fact>
     Public Sub LedgerFlagsDropWhatTheyName()
         Dim Full As DataTable = Bll.getstocksubsidiaryReportDtab(Mine, True, True, True)
-        Assert.Equal({"RT-G1", "RT-G2"}, Goods(Full))
+        Assert.Equal({"RG1", "RG2"}, Goods(Full))
         Assert.Equal({30D, 50D, 40D, 80D, 75D, 90D, 90D}, Col(Full, "iBalance").Take(7))
         Assert.Equal("结余", Full.Rows(6)("cKind"))
         Dim Bare As DataTable = Bll.getstocksubsidiaryReportDtab(Mine, False, False, False)
-        Assert.Equal({"RT-G1"}, Goods(Bare))
+        Assert.Equal({"RG1"}, Goods(Bare))
         Assert.Equal(7, Bare.Rows.Count)
         Assert.False(Bare.Columns.Contains("iPrice"))
     End Sub
 
     <Fact>
     Public Sub StatisticsCountThePeriod()
-        Dim Dtab As DataTable = Bll.getINVtabDtab(Mine, "", "2026-03-01", "2026-03-31", True, True, True, True)
-        Assert.Equal({"RT-G1", "RT-G2", "RT-G3"}, Goods(Dtab))
+        Dim Dtab As DataTable = Bll.getINVtabDtab(Mine, "", M1, M31, True, True, True, True)
+        Assert.Equal({"RG1", "RG2", "RG3"}, Goods(Dtab))
         Assert.Equal({80D, 15D, 5D, 90D, 180D}, {"iBeginNum", "iInNum", "iOutNum", "iEndNum", "iEndMoney"}.Select(Function(c) Col(Dtab, c)(0)))
-        Dim Bare As DataTable = Bll.getINVtabDtab(Mine, "", "2026-03-01", "2026-03-31", True, False, False, False)
-        Assert.Equal({"RT-G1"}, Goods(Bare))
+        Dim Bare As DataTable = Bll.getINVtabDtab(Mine, "", M1, M31, True, False, False, False)
+        Assert.Equal({"RG1"}, Goods(Bare))
         Assert.False(Bare.Columns.Contains("iInMoney"))
-        Assert.Equal({90D, 10D}, Col(Bll.getINVtabDtab(Mine, "cStockCode", "2026-03-01", "2026-03-31", False, False, True, True), "iEndNum"))
+        Assert.Equal({90D, 10D}, Col(Bll.getINVtabDtab(Mine, "cStockCode", M1, M31, False, False, True, True), "iEndNum"))
         Dim Stat As DataTable = Bll.getStockStatAnalysisReportDtab(G1, False, True)
         Assert.Equal({50D, 0D, 55D, -5D, 100D, 200D}, {"iPANum", "iTFNum", "iAJNum", "iPLNum", "iNum", "iMoney"}.Select(Function(c) Col(Stat, c).Single()))
         Assert.Equal({-10D, 10D}, Col(Bll.getStockStatAnalysisReportDtab(G1, True, False), "iTFNum"))
@@ -90,13 +88,12 @@ Public Class InvReportTests
 
     <Fact>
     Public Sub SlowMovingAndGoodsDetail()
-        Assert.Equal({"RT-G1", "RT-G2", "RT-G3"}, Goods(Bll.getStockPrimnessReportDtab(Mine, True, False, "I", 1, "2026-03-31")))
-        Dim Slow As DataTable = Bll.getStockPrimnessReportDtab(Mine, False, True, "", 1, "2026-03-31")
-        Assert.Equal({"S2"}, Slow.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("cStockCode"))))
-        Assert.Equal({20D}, Col(Slow, "iMoney"))
-        Dim Mx As DataTable = Bll.getStockMxReportDtab(Mine, "2026-03-01", True, False)
-        Assert.Equal({"RT-G1"}, Goods(Mx))
+        Assert.Equal({"RG1", "RG2", "RG3"}, Goods(Bll.getStockPrimnessReportDtab(Mine, True, False, "I", 1, M31)))
+        Dim Slow As DataTable = Bll.getStockPrimnessReportDtab(Mine, False, True, "", 1, M31)
+        Assert.Equal({10D, 20D}, {"iNum", "iMoney"}.Select(Function(c) Col(Slow, c).Single()))
+        Dim Mx As DataTable = Bll.getStockMxReportDtab(Mine, M1, True, False)
+        Assert.Equal({"RG1"}, Goods(Mx))
         Assert.Equal({80D, 75D, 90D, 10D}, Col(Mx, "iBalance"))
-        Assert.Equal({"RT-G1", "RT-G2", "RT-G3"}, Goods(Bll.getStockMxReportDtab(Mine, "2026-03-01", False, True)))
+        Assert.Equal({"RG1", "RG2", "RG3"}, Goods(Bll.getStockMxReportDtab(Mine, M1, False, True)))
     End Sub
 End Class
