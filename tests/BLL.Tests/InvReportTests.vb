@@ -14,12 +14,11 @@ Public Class InvReportTests
         Function()
             Const L As String = "cGoodsCode text, cStockCode text, iQty numeric);", K As String = "cGoodsCode, cStockCode, iQty) values "
             DbHelper.Execute("create table if not exists INVMA (cMA06 text, iPrice numeric); create table if not exists INVPA (cPA01 text, cPA03 text, " & L &
-                "create table if not exists INVTF (cTF01 text, cTF03 text, cInStockCode text, " & L & "create table if not exists INVAJ (cAJ01 text, cAJ02 text, dAJ06 date, iState int, " & L &
+                "create table if not exists INVTF (cTF01 text, cTF03 text, cInStockCode text, " & L & "create table if not exists INVAJ (cAJ01 text, cAJ02 text, dAJ06 date, " & L &
                 "create table if not exists INVCS (cCS01 text, cCS03 text, dCS06 date, " & L & "insert into INVMA (cMA06, iPrice) values ('RG1',2),('RG2',1),('RG3',1);" &
                 "insert into INVPA (cPA01, cPA03, " & K & "('PA','PA-1','RG1','S1',30),('PA','PA-2','RG1','S1',20),('PA','PA-3','RG2','S1',5);" &
                 "insert into INVTF (cTF01, cTF03, cInStockCode, " & K & "('TF','TF-1','S2','RG1','S1',10);" &
-                "insert into INVAJ (cAJ01, cAJ02, dAJ06, iState, " & K & "('AJ','AJ-1','2026-03-20',1,'RG1','S1',15),('AJ','AJ-2','2026-01-10',1,'RG1','S1',40)," &
-                "('AJ','AJ-3','2026-03-20',0,'RG1','S1',99),('AJ','AJ-4','2026-03-20',1,null,null,null);" &
+                "insert into INVAJ (cAJ01, cAJ02, dAJ06, " & K & "('AJ','AJ-1','2026-03-20','RG1','S1',15),('AJ','AJ-2','2026-01-10','RG1','S1',40),('AJ','AJ-3','2026-03-20',null,null,null);" &
                 "insert into INVPL values ('PL','PL-1','2026-03-15','RG1','S1',5),('PL','PL-2','2026-01-06','RG2','S1',5);" &
                 "insert into INVCS (cCS01, cCS03, dCS06, " & K & "('CS','CS-1','2026-03-20','RG1','S1',3);" &
                 "insert into INV_Stock values ('RG1','S1',90),('RG1','S2',10),('RG2','S1',0),('RG3','S1',0)")

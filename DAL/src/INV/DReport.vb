@@ -4,19 +4,18 @@ Namespace INV
     ''' The stock reports. They read the INV documents' lines (rows with goods) as movements: cKind,
     ''' cOrderSort, cOrderCode, dDate, cGoodsCode, cStockCode, iNum as written and iQty signed as it
     ''' moves stock (PA and AJ in, PL out, TF out of cStockCode and into cInStockCode, CS none), with
-    ''' the item's price INVMA.iPrice and the amounts iMoney (of iNum) and iAmt (of iQty). AJ lines
-    ''' count once checked (iState not 0); PA and TF lines carry no date. A balance at a date is
-    ''' INV_Stock less the movements after it. A Filter is an SQL condition on the report's row
-    ''' columns, "" for all.
+    ''' the item's price INVMA.iPrice and the amounts iMoney (of iNum) and iAmt (of iQty). PA and TF
+    ''' lines carry no date. A balance at a date is INV_Stock less the movements after it. A Filter
+    ''' is an SQL condition on the report's row columns, "" for all.
     ''' </summary>
     Public Class DReport
         ''' <summary>
-        ''' Of each document table: kind, sort, code, date, stock, sign and the lines counted.
+        ''' Of each document table: kind, sort, code, date, stock and sign.
         ''' </summary>
         Private Shared ReadOnly Docs As String()() = {
-            ({"PA", "cPA01", "cPA03", "null", "cStockCode", "1", "true"}), ({"TF", "cTF01", "cTF03", "null", "cStockCode", "-1", "true"}),
-            ({"TF", "cTF01", "cTF03", "null", "cInStockCode", "1", "true"}), ({"AJ", "cAJ01", "cAJ02", "dAJ06", "cStockCode", "1", "iState<>0"}),
-            ({"PL", "cPL01", "cPL03", "dPL06", "cStockCode", "-1", "true"}), ({"CS", "cCS01", "cCS03", "dCS06", "cStockCode", "0", "true"})}
+            ({"PA", "cPA01", "cPA03", "null", "cStockCode", "1"}), ({"TF", "cTF01", "cTF03", "null", "cStockCode", "-1"}),
+            ({"TF", "cTF01", "cTF03", "null", "cInStockCode", "1"}), ({"AJ", "cAJ01", "cAJ02", "dAJ06", "cStockCode", "1"}),
+            ({"PL", "cPL01", "cPL03", "dPL06", "cStockCode", "-1"}), ({"CS", "cCS01", "cCS03", "dCS06", "cStockCode", "0"})}
         Private Shared ReadOnly StockKinds As String() = {"PA", "TF", "AJ", "PL"}
         Private Const Pair As String = "cGoodsCode, cStockCode"
         ''' <summary>
@@ -43,7 +42,7 @@ Namespace INV
         Private Shared Function Moves(ByVal Kinds As IEnumerable(Of String)) As String
             Return "select t.*, coalesce(g.iPrice,0) as iPrice, t.iNum*coalesce(g.iPrice,0) as iMoney, t.iQty*coalesce(g.iPrice,0) as iAmt from (" &
                 String.Join(" union all ", Docs.Where(Function(d) Kinds.Contains(d(0))).Select(Function(d) String.Format("select '{0}'::text as cKind, {1}::text as cOrderSort, " &
-                "{2}::text as cOrderCode, {3}::date as dDate, cGoodsCode::text, {4}::text as cStockCode, iQty as iNum, {5}*iQty as iQty from INV{0} where cGoodsCode is not null and {6}", d))) &
+                "{2}::text as cOrderCode, {3}::date as dDate, cGoodsCode::text, {4}::text as cStockCode, iQty as iNum, {5}*iQty as iQty from INV{0} where cGoodsCode is not null", d))) &
                 ") t left join INVMA g on g.cMA06=t.cGoodsCode"
         End Function
 
