@@ -110,5 +110,13 @@ CREATE FUNCTION INVSU_Rate(g text, u text) RETURNS numeric AS
     LANGUAGE sql STABLE;
 
 -- INV reports
+-- PL documents: one row per line, issuing iQty of goods cGoodsCode from stock cStockCode.
+CREATE TABLE INVPL (cPL01 varchar(10), cPL03 varchar(30), dPL06 timestamp, cGoodsCode varchar(30), cStockCode varchar(20),
+    iQty numeric(18,4));
 
 -- PUR
+-- Suppliers: iCheckStatus holds CustomCommon.CheckStatus; cLevel the rating VenderLevel gives from the
+-- delivery and quality scores.
+CREATE TABLE PUR_Vender (cVenderCode varchar(20) PRIMARY KEY, cVenderName varchar(100), iCheckStatus smallint NOT NULL DEFAULT 0,
+    cTaxType varchar(20), iTax numeric(18,4) NOT NULL DEFAULT 0, iDeliveryScore numeric(18,4) NOT NULL DEFAULT 0,
+    iQualityScore numeric(18,4) NOT NULL DEFAULT 0, cLevel varchar(2));
