@@ -97,10 +97,12 @@ CREATE TABLE INVSU (cGoodsCode varchar(30) REFERENCES INVMA ON DELETE CASCADE, c
 CREATE TABLE INVMA_Price (cGoodsCode varchar(30), cCode varchar(20), bSale boolean NOT NULL, cTaxType varchar(20) NOT NULL DEFAULT '',
     iTax numeric(9,4) NOT NULL DEFAULT 0, cPriceType varchar(20) NOT NULL DEFAULT '', iUnitPrice numeric(18,6) NOT NULL,
     dStart date NOT NULL DEFAULT current_date);
--- The document lines that ReCheckExcessPayNum, ReBatchGoodsPayBool and ReUnitToOrderUseByDelBool read.
--- It has no rows until the documents' line tables are selected into it.
-CREATE VIEW INVMA_OrderLine AS SELECT ''::varchar AS OrderSort, ''::varchar AS OrderCode, ''::varchar AS cGoodsCode,
-    ''::varchar AS cStockCode, ''::varchar AS cUnit, 0::numeric AS iNum WHERE false;
+-- The document lines that ReCheckExcessPayNum, ReBatchGoodsPayBool and ReUnitToOrderUseByDelBool read:
+-- the lines of AJ, PA and TF, in the item's base unit.
+CREATE VIEW INVMA_OrderLine AS SELECT l.OrderSort, l.OrderCode, l.cGoodsCode, l.cStockCode, m.cUnit, l.iNum FROM (
+    SELECT cAJ01 AS OrderSort, cAJ02 AS OrderCode, cGoodsCode, cStockCode, iQty AS iNum FROM INVAJ
+    UNION ALL SELECT cPA01, cPA03, cGoodsCode, cStockCode, iQty FROM INVPA
+    UNION ALL SELECT cTF01, cTF03, cGoodsCode, cStockCode, iQty FROM INVTF) l JOIN INVMA m ON m.cMA06 = l.cGoodsCode;
 -- The stock of an item in one stock, or in all stocks for ''.
 CREATE FUNCTION INV_StockNum(g text, s text) RETURNS numeric AS
     'SELECT coalesce(sum(iNum), 0) FROM INV_Stock WHERE cGoodsCode = g AND (s = '''' OR cStockCode = s)' LANGUAGE sql STABLE;
