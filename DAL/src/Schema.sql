@@ -26,7 +26,27 @@ INSERT INTO SysBasicSetting VALUES (0, '');
 -- ARP
 
 -- CDM
-CREATE TABLE CDM_WHBuyer (BuyerCode varchar(20) PRIMARY KEY, BuyerName varchar(100));
+-- Customers: BuyerSign holds CustomCommon.CheckStatus. Their unit prices of goods.
+CREATE TABLE CDM_WHBuyer (BuyerCode varchar(20) PRIMARY KEY, BuyerName varchar(100), BuyerShort varchar(50),
+    BuyerSign smallint NOT NULL DEFAULT 0, TaxType varchar(20));
+CREATE TABLE CDM_WHBuyerPrice (BuyerCode varchar(20), GoodsCode varchar(30), UnitPrice numeric(18,6) NOT NULL,
+    PRIMARY KEY (BuyerCode, GoodsCode));
+CREATE FUNCTION Getbuyertaxtype(text) RETURNS varchar AS 'SELECT TaxType FROM CDM_WHBuyer WHERE BuyerCode = $1' LANGUAGE sql STABLE;
+-- Barcode settings and pictures; bill print formats, whose OrderCode is the OrderSort followed by a number.
+CREATE TABLE CDM_Barcode1 (cMC01 varchar(20), cMC02 varchar(20), cMC03 varchar(100), PRIMARY KEY (cMC01, cMC02));
+CREATE TABLE CDM_Barcode2 (bc2id varchar(20) PRIMARY KEY, Pic1 bytea, Pic2 bytea, Pic3 bytea, Pic4 bytea, Pic5 bytea);
+CREATE TABLE CDM_WHBillPF (OrderSort varchar(20), OrderCode varchar(30), PFName varchar(100), PRIMARY KEY (OrderSort, OrderCode));
+-- A value "" of GetBarcode1 and GetBillPF lists all. GetBuyer1 takes ValidateData's condition as {1}.
+INSERT INTO SysMessageSql VALUES
+    ('GetBuyer', 'select * from CDM_WHBuyer where 1=1 {0} order by BuyerCode'),
+    ('GetBuyer1', 'select * from CDM_WHBuyer where 1=1 {1} order by BuyerCode'),
+    ('GetIBuyer', 'select BuyerCode from CDM_WHBuyer where 1=1 {0}'),
+    ('GetGoodsBuyerPrice', 'select * from CDM_WHBuyerPrice where GoodsCode=@p0 and BuyerCode=@p1'),
+    ('GetBarcode1', 'select * from CDM_Barcode1 where @p0='''' or cMC01=@p0 order by cMC01, cMC02'),
+    ('Getbarcode1Inf', 'select * from CDM_Barcode1 where 1=1 {0} order by cMC01, cMC02'),
+    ('Getbarcode2Info', 'select * from CDM_Barcode2 order by bc2id'),
+    ('GetBillPF', 'select * from CDM_WHBillPF where @p0='''' or OrderSort=@p0 order by OrderSort, OrderCode'),
+    ('GetBillPF1', 'select * from CDM_WHBillPF where 1=1 {0} order by OrderSort, OrderCode');
 
 -- INV stock on hand, shared by the INV documents (which post to it), base settings and reports.
 -- Other parts add the columns they need with ALTER TABLE in their own section.

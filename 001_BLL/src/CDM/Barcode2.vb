@@ -67,7 +67,7 @@ Public Class Barcode2
     End Sub
     Public Sub WritePic(ByVal strbc2id As String, ByVal B1() As Byte, ByVal B2() As Byte, ByVal B3() As Byte, _
                  ByVal B4() As Byte, ByVal B5() As Byte)
-
+        Global.DAL.CDM.Barcode.Barcode2.Create().WritePic(strbc2id, B1, B2, B3, B4, B5)
     End Sub
 #End Region
 
