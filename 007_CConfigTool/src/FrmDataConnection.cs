@@ -158,10 +158,10 @@ namespace CConfigTool
                             // The edition is logged only when the flag actually flips, so repeated
                             // saves against the same edition write no log. Each message is written
                             // twice, once with true and once with false as the last argument.
-                            if (frmLogin.DataBaseMssql == false)
+                            if (TopMod.CodeMod.SuxClientControls.FrmLogin.DataBaseMssql == false)
                             {
                                 
-                                frmLogin.DataBaseMssql = true;
+                                TopMod.CodeMod.SuxClientControls.FrmLogin.DataBaseMssql = true;
                                 //日志
                                 InterClass.Public_Logs("数据库连接", "数据连接方式>>选择.Net Framework 数据提供程序; *   MSSQL Server 2008Express 数据源", true);
                                 
@@ -170,9 +170,9 @@ namespace CConfigTool
                         }
                         else
                         {
-                            if (frmLogin.DataBaseMssql == true)
+                            if (TopMod.CodeMod.SuxClientControls.FrmLogin.DataBaseMssql == true)
                             {
-                                frmLogin.DataBaseMssql = false;
+                                TopMod.CodeMod.SuxClientControls.FrmLogin.DataBaseMssql = false;
 
                                 InterClass.Public_Logs("数据库连接", "数据连接方式>>选择.Net Framework 数据提供程序; *   MSSQL Server 2008 数据源", true);
 
@@ -193,10 +193,6 @@ namespace CConfigTool
                         return;
                     }
                 }
-                // The direct-address path closes here, so it never reaches SaveSetting or
-                // re-enables the login button.
-                this.Close();
-                return;
             }
             if (this.rb_protocol2.Checked == true)
             {
@@ -209,7 +205,7 @@ namespace CConfigTool
 
             }
             SaveSetting();
-            frmLogin.btn_Login.Enabled = true;
+            TopMod.CodeMod.SuxClientControls.FrmLogin.btn_Login.Enabled = true;
             this.Close();
             return;
 
@@ -323,8 +319,8 @@ namespace CConfigTool
                     VVbo = true;
                 }
 
-                // The Sys section is written only if at least one text or combo key already
-                // existed. A change to the protocol keys alone does not set VVbo.
+                // The protocol keys are always in the table, so the Sys section is always written.
+                VVbo = true;
                 if (VVbo == true)
                 {
                     TopMod.CodeMod.IniDataAccess.IniWriteValue(InterClass.AccessSttType, "Sys", TopMod.CodeMod.BasFunction.GetValueType(TopMod.CodeMod.AccessFile.AccessWrite));
@@ -423,8 +419,7 @@ namespace CConfigTool
             string tmpName = null;
             tmpName = ServerName;
 
-            // Substring(0, 3) throws when the account is shorter than three characters.
-            if (cb1.Text.Trim().ToLower().Substring(0, 3) != "sql")
+            if (!cb1.Text.Trim().ToLower().StartsWith("sql"))
             {
                 tmpAccount = cb1.Text.ToString().Trim().ToUpper();
                 cb1.Text = tmpAccount;
@@ -519,7 +514,7 @@ namespace CConfigTool
                 {
                     if (stringIP != "")
                     {
-                        if (stringIP.Substring(0, 2) != "") {
+                        if (stringIP.Length > 1) {
                          
                             if (stringIP.Substring(0, 2) != "Ht")
                             {
@@ -532,14 +527,6 @@ namespace CConfigTool
 
 
                                 }
-                                else
-                                {
-                                    cb2.Text = "http://" + txt_ServerHttp.Text;
-                                }
-                            }
-                            else
-                            {
-                                cb2.Text = "http://" + txt_ServerHttp.Text;
                             }
 
                         }
@@ -559,9 +546,8 @@ namespace CConfigTool
                 {
                     return false;
                 }
-                // The comparison is ordinal and case-sensitive, and a match anywhere in cb1 waives
-                // the password. btn_Test_Click waives it only when cb1 starts with "sql".
-                if (cb1.Text.IndexOf("sql", System.StringComparison.Ordinal) == -1) {
+                // As in btn_Test_Click, an account starting with "sql" waives the password.
+                if (!cb1.Text.Trim().StartsWith("sql", System.StringComparison.Ordinal)) {
                  
                     if (Tb2.Text == "") {
                         return false;
@@ -787,17 +773,14 @@ namespace CConfigTool
             //test 登录
             bool TestBoo = default(bool);
             string MACheck = null;
-            // The public key is refreshed only when a MAC value exists. It uses ApiUrl as it
-            // stands before TestLoginClient replaces it with the new address.
+            // The public key is refreshed only when a MAC value exists, from the address tested.
             MACheck = TopMod.CodeMod.SuxClientControls.FrmLogin.pubKeyMacValue;
             if (string.IsNullOrEmpty(MACheck) == false)
             {
-                TopMod.CodeMod.Services.FrmLoginClientMod.GetNewPublicKeyStr(TopMod.CodeMod.Plat_System.FrmLoginClient.FlexOpeMod.ApiUrl);
+                TopMod.CodeMod.Services.FrmLoginClientMod.GetNewPublicKeyStr(Http);
             }
             
 
-            // TestLoginClient always returns true, so the branches below run even if the login did
-            // not succeed.
             TestBoo = TestLoginClient(Http);
 
             if (TestBoo == true)
@@ -846,8 +829,7 @@ namespace CConfigTool
             TopMod.CodeMod.Plat_System.FrmLoginClient.FlexOpeMod.ApiUrl = Http;
 
             TopMod.CodeMod.Services.FrmLoginClientMod.PlatIni();
-            TopMod.CodeMod.Plat_System.FrmLoginClient.LoginRun();
-            return true;
+            return TopMod.CodeMod.Plat_System.FrmLoginClient.LoginRun();
         }
         #endregion
 
