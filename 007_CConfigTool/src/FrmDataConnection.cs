@@ -193,6 +193,10 @@ namespace CConfigTool
                         return;
                     }
                 }
+                // The direct-address path closes here, so it never reaches SaveSetting or
+                // re-enables the login button.
+                this.Close();
+                return;
             }
             if (this.rb_protocol2.Checked == true)
             {
@@ -319,8 +323,8 @@ namespace CConfigTool
                     VVbo = true;
                 }
 
-                // The protocol keys are always in the table, so the Sys section is always written.
-                VVbo = true;
+                // The Sys section is written only if at least one text or combo key already
+                // existed. A change to the protocol keys alone does not set VVbo.
                 if (VVbo == true)
                 {
                     TopMod.CodeMod.IniDataAccess.IniWriteValue(InterClass.AccessSttType, "Sys", TopMod.CodeMod.BasFunction.GetValueType(TopMod.CodeMod.AccessFile.AccessWrite));
@@ -546,8 +550,9 @@ namespace CConfigTool
                 {
                     return false;
                 }
-                // As in btn_Test_Click, an account starting with "sql" waives the password.
-                if (!cb1.Text.Trim().StartsWith("sql", System.StringComparison.Ordinal)) {
+                // The comparison is ordinal and case-sensitive, and a match anywhere in cb1 waives
+                // the password. btn_Test_Click waives it only when cb1 starts with "sql".
+                if (cb1.Text.IndexOf("sql", System.StringComparison.Ordinal) == -1) {
                  
                     if (Tb2.Text == "") {
                         return false;
@@ -773,14 +778,17 @@ namespace CConfigTool
             //test 登录
             bool TestBoo = default(bool);
             string MACheck = null;
-            // The public key is refreshed only when a MAC value exists, from the address tested.
+            // The public key is refreshed only when a MAC value exists. It uses ApiUrl as it
+            // stands before TestLoginClient replaces it with the new address.
             MACheck = TopMod.CodeMod.SuxClientControls.FrmLogin.pubKeyMacValue;
             if (string.IsNullOrEmpty(MACheck) == false)
             {
-                TopMod.CodeMod.Services.FrmLoginClientMod.GetNewPublicKeyStr(Http);
+                TopMod.CodeMod.Services.FrmLoginClientMod.GetNewPublicKeyStr(TopMod.CodeMod.Plat_System.FrmLoginClient.FlexOpeMod.ApiUrl);
             }
             
 
+            // TestLoginClient always returns true, so the branches below run even if the login did
+            // not succeed.
             TestBoo = TestLoginClient(Http);
 
             if (TestBoo == true)
@@ -829,7 +837,8 @@ namespace CConfigTool
             TopMod.CodeMod.Plat_System.FrmLoginClient.FlexOpeMod.ApiUrl = Http;
 
             TopMod.CodeMod.Services.FrmLoginClientMod.PlatIni();
-            return TopMod.CodeMod.Plat_System.FrmLoginClient.LoginRun();
+            TopMod.CodeMod.Plat_System.FrmLoginClient.LoginRun();
+            return true;
         }
         #endregion
 
