@@ -8,14 +8,12 @@ Public Class InvReportTests
 
     ''' <summary>
     ''' RG1 (price 2): PA 30 and 20 into S1, TF 10 from S1 to S2, AJ +40 (Jan 10) and +15 (Mar 20), PL 5
-    ''' (Mar 15): 90 in S1, 10 in S2; RG2: PA 5, PL 5; RG3: 0. Tables not yet in the schema are made.
+    ''' (Mar 15): 90 in S1, 10 in S2; RG2: PA 5, PL 5; RG3: 0.
     ''' </summary>
     Private Shared ReadOnly Data As New Lazy(Of Boolean)(
         Function()
-            Const L As String = "cGoodsCode text, cStockCode text, iQty numeric);", K As String = "cGoodsCode, cStockCode, iQty) values "
-            DbHelper.Execute("create table if not exists INVMA (cMA06 text, iPrice numeric); create table if not exists INVPA (cPA01 text, cPA03 text, " & L &
-                "create table if not exists INVTF (cTF01 text, cTF03 text, cInStockCode text, " & L & "create table if not exists INVAJ (cAJ01 text, cAJ02 text, dAJ06 date, " & L &
-                "create table if not exists INVCS (cCS01 text, cCS03 text, dCS06 date, " & L & "insert into INVMA (cMA06, iPrice) values ('RG1',2),('RG2',1),('RG3',1);" &
+            Const K As String = "cGoodsCode, cStockCode, iQty) values "
+            DbHelper.Execute("insert into INVMA (cMA06, iPrice) values ('RG1',2),('RG2',1),('RG3',1);" &
                 "insert into INVPA (cPA01, cPA03, " & K & "('PA','PA-1','RG1','S1',30),('PA','PA-2','RG1','S1',20),('PA','PA-3','RG2','S1',5);" &
                 "insert into INVTF (cTF01, cTF03, cInStockCode, " & K & "('TF','TF-1','S2','RG1','S1',10);" &
                 "insert into INVAJ (cAJ01, cAJ02, dAJ06, " & K & "('AJ','AJ-1','2026-03-20','RG1','S1',15),('AJ','AJ-2','2026-01-10','RG1','S1',40),('AJ','AJ-3','2026-03-20',null,null,null);" &

@@ -66,8 +66,7 @@ Public Class VenderTests
 
     <Fact>
     Public Sub UnitPriceIsTheOneInEffectForThePair()
-        DbHelper.Execute("create table if not exists INVMA_Price (cGoodsCode text, cCode text, bSale boolean, iUnitPrice numeric, dStart date);" &
-            "insert into INVMA_Price (cGoodsCode, cCode, bSale, iUnitPrice, dStart) values ('G1','VTP',false,10,'2026-01-01'),('G1','VTP',false,12,'2026-03-01')," &
+        DbHelper.Execute("insert into INVMA_Price (cGoodsCode, cCode, bSale, iUnitPrice, dStart) values ('G1','VTP',false,10,'2026-01-01'),('G1','VTP',false,12,'2026-03-01')," &
             "('G1','VTP',false,20,'2999-01-01'),('G1','VTP',true,30,'2026-03-02'),('G2','VTP',false,5,'2026-02-01')")
         Assert.Equal(12D, Bll.GetiUnitPrice("G1", "VTP"))
         Assert.Equal(0D, Bll.GetiUnitPrice("G9", "VTP"))
