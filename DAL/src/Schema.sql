@@ -70,6 +70,7 @@ INSERT INTO SysMessageSql VALUES
     ('GetBuyer1', 'select * from CDM_WHBuyer where 1=1 {1} order by BuyerCode'),
     ('GetIBuyer', 'select BuyerCode from CDM_WHBuyer where 1=1 {0}'),
     ('GetGoodsBuyerPrice', 'select * from CDM_WHBuyerPrice where GoodsCode=@p0 and BuyerCode=@p1'),
+    ('GetGoodsBuyerPriceXh', 'select * from CDM_WHBuyerPrice where {0}'),
     ('GetBarcode1', 'select * from CDM_Barcode1 where @p0='''' or cMC01=@p0 order by cMC01, cMC02'),
     ('Getbarcode1Inf', 'select * from CDM_Barcode1 where 1=1 {0} order by cMC01, cMC02'),
     ('Getbarcode2Info', 'select * from CDM_Barcode2 order by bc2id'),

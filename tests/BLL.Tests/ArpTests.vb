@@ -25,6 +25,7 @@ Public Class ArpTests
         Assert.True(Job.insert(New Model.ARP.OrderSort With {.OrderSort = "T4A", .OrderSortName = "a"}))
         Assert.True(Job.insert(New Model.ARP.OrderSort With {.OrderSort = "T4B", .OrderSortName = "b"}))
         Assert.True(Job.update(New Model.ARP.OrderSort With {.OrderSort = "T4B", .OrderSortName = "b2"}))
+        Assert.False(Job.insert(New Model.ARP.OrderSort With {.OrderSort = "T4B", .OrderSortName = "taken"}))
         Assert.Equal("b2", Job.getOrderSortInfoCollection(" and OrderSort like 'T4%'").Last().OrderSortName)
         Assert.True(Job.delete("T4A"))
         Assert.False(Job.delete("T4A"))

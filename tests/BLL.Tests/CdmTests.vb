@@ -32,6 +32,8 @@ Public Class CdmTests
         Assert.Equal("VAT", Job.GetBuyerTaxType("CDMJ1"))
         DbHelper.Execute("insert into CDM_WHBuyerPrice values ('CDMJ1', 'G1', 12.5)")
         Assert.Equal(12.5D, Job.GetiUnitPrice("CDMJ1", "G1"))
+        DbHelper.Execute("insert into CDM_WHBuyerPrice values ('00005', 'G1', 3), ('00005', 'G2', 4)")
+        Assert.Equal({"G1", "G2"}, Job.GetUnitPriceXh().Rows.Cast(Of DataRow).Select(Function(r) CStr(r("GoodsCode"))).OrderBy(Function(s) s))
         Assert.True(Job.delete("CDMJ1", ReErr), ReErr)
         Assert.Empty(Job.getBuyerInfoCollection(" and BuyerCode='CDMJ1'"))
         Assert.False(Job.delete("CDMJ1", ReErr))

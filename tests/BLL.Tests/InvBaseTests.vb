@@ -129,6 +129,25 @@ Public Class InvBaseTests
     End Sub
 
     <Fact>
+    Public Sub DocumentLinesPassingTheStockOverAllStocksAreNamed()
+        NewItem("IB-D1", Sub(i)
+                             i.bBatch = True
+                             i.cVenderCode = "IB-DV"
+                         End Sub, 2)
+        DbHelper.Execute("insert into INV_Stock values ('IB-D1','S2',3)")
+        For Each Line In {("IB-DA", 4D), ("IB-DB", 6D)}
+            Assert.Equal(CustomCommon.ExecResult.Succeed, BLL.INV.INVPA.Create().Insert(New Model.INV.Bill.INVPAInfo With {.cPA01 = "PA", .cPA03 = Line.Item1, .cGoodsCode = "IB-D1", .cStockCode = "S1", .iQty = Line.Item2}, Err))
+        Next
+        Assert.True(MA.ReCheckExcessPayNum("PA", "IB-DA", "1", Err))
+        Assert.True(MA.ReBatchGoodsPayBool("IB-DV", "PA", "IB-DA", Err))
+        Assert.False(MA.ReCheckExcessPayNum("PA", "IB-DB", "1", Err))
+        Assert.Equal("以下货品库存不足：IB-D1", Err)
+        Err = ""
+        Assert.False(MA.ReBatchGoodsPayBool("IB-DV", "PA", "IB-DB", Err))
+        Assert.Equal("以下货品库存不足：IB-D1", Err)
+    End Sub
+
+    <Fact>
     Public Sub APriceIsFoundForTheCustomerAndNoneForAnother()
         NewItem("IB-R1")
         DbHelper.Execute("insert into INVMA_Price (cGoodsCode, cCode, bSale, cTaxType, iTax, iUnitPrice, dStart) values" &

@@ -76,6 +76,17 @@ Public Class InvDocTests
     End Sub
 
     <Fact>
+    Public Sub TwoSheetsOfOneDayBuildAdjustmentsWithConsecutiveCodes()
+        Dim Doc = BLL.INV.INVCS.Create(), ReErr As String = ""
+        For Each Sheet In {"T6CS2", "T6CS3"}
+            Assert.Equal(CustomCommon.ExecResult.Succeed, Doc.Insert(New INVCSInfo With {.cCS01 = "CS", .cCS03 = Sheet, .dCS06 = #8/2/2026#, .cGoodsCode = Sheet & "G", .cStockCode = "W2", .iQty = 1}, ReErr))
+            Assert.True(Doc.BuildAdjustOrder("CS", Sheet, ReErr), ReErr)
+        Next
+        Dim Lines = BLL.INV.INVAJ.Create().getInfo(" and cAJ02 like 'AJ20260802%'").OrderBy(Function(i) i.cAJ02)
+        Assert.Equal({("AJ202608020001", "T6CS2", "T6CS2G"), ("AJ202608020002", "T6CS3", "T6CS3G")}, Lines.Select(Function(i) (i.cAJ02, i.cAJ04, i.cGoodsCode)))
+    End Sub
+
+    <Fact>
     Public Sub NoAdjustmentIsBuiltFromASheetWithoutRows()
         Dim ReErr As String = "", Before = DbHelper.ExecuteScalar("select count(*) from INVAJ")
         Assert.False(BLL.INV.INVCS.Create().BuildAdjustOrder("CS", "T6NONE", ReErr))

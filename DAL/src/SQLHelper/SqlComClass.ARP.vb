@@ -83,9 +83,11 @@ Namespace SQLHelper
 #End Region
 
 #Region "Order sorts"
+        ''' <summary>
+        ''' Adds the order sort; False when the row is refused, as for a sort already there.
+        ''' </summary>
         Public Shared Function OrderSort_insert(ByVal os As Model.ARP.OrderSort) As Boolean
-            Dim Op As DbOperation = DbHelper.InsertOperation("ARP_OrderSort", os)
-            Return DbHelper.Execute(Op.Sql, Op.Values) = 1
+            Return DbHelper.ExecuteList(New DbOperationList From {DbHelper.InsertOperation("ARP_OrderSort", os)}, "")
         End Function
 
         ''' <summary>

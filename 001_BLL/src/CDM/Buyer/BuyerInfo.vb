@@ -60,7 +60,7 @@ Public Class BuyerInfo
         Return SqlComClass.MessageSqlDataTable("GetGoodsBuyerPrice", GoodsCode, BuyerCode)
     End Function
     Public Function GetUnitPriceXh() As DataTable
-        Return SqlComClass.MessageSqlDataTable("GetGoodsBuyerPrice", "BuyerCode='00005'")
+        Return SqlComClass.MessageSqlDataTable("GetGoodsBuyerPriceXh", "BuyerCode='00005'")
     End Function
     Public Function GetiUnitPrice(ByVal BuyerCode As String, ByVal GoodsCode As String) As Decimal
         Dim dt As DataTable = GetUnitPrice(GoodsCode, BuyerCode)

@@ -141,7 +141,7 @@ Namespace INV.BaseSetting
 
         Private Function Shortage(ByVal OrderSort As String, ByVal OrderCode As String, ByVal Where As String, ByVal Stock As String, ByVal Value As String, ByRef ReErr As String) As Boolean
             Dim Goods = DbHelper.Query("select l.cGoodsCode from INVMA_OrderLine l join INVMA m on m.cMA06=l.cGoodsCode where l.OrderSort=@p0 and l.OrderCode=@p1 and " & Where &
-                                       " group by l.cGoodsCode, " & Stock & " having sum(l.iNum)>INV_StockNum(l.cGoodsCode, " & Stock & ")", OrderSort, OrderCode, Value).Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0))).ToArray()
+                                       " group by l.cGoodsCode" & If(Stock = "''", "", ", " & Stock) & " having sum(l.iNum)>INV_StockNum(l.cGoodsCode, " & Stock & ")", OrderSort, OrderCode, Value).Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0))).ToArray()
             If Goods.Length > 0 Then ReErr = "以下货品库存不足：" & String.Join(",", Goods)
             Return Goods.Length = 0
         End Function

@@ -57,8 +57,12 @@ Namespace INV.Bill
         Public Function getInfo(ByVal Filter As String) As INVCSInfoCollection Implements IINVCS.getInfo
             Return T.Find(Of INVCSInfo, INVCSInfoCollection)(Filter)
         End Function
+        ''' <summary>
+        ''' A new code of the sort; an AJ code, for the adjustment a sheet builds, is numbered where
+        ''' the adjustments are kept.
+        ''' </summary>
         Public Function getNewOrderCode(ByVal Sort As String, ByVal D As Date) As String Implements IINVCS.getNewOrderCode
-            Return T.NewCode(Sort, D)
+            Return If(Sort = "AJ", INVAJ.Create.getNewOrderCode(Sort, D), T.NewCode(Sort, D))
         End Function
         Public Function getNewOrderCode_byOrderSort(ByVal OrderCodeList As ObjectCollection(Of String), ByVal Pstr As String, ByVal datevalue As Date) As String Implements IINVCS.getNewOrderCode_byOrderSort
             Return T.NewCode(Pstr, datevalue, OrderCodeList)
