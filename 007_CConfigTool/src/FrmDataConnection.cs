@@ -787,8 +787,7 @@ namespace CConfigTool
             }
             
 
-            // TestLoginClient always returns true, so the branches below run even if the login did
-            // not succeed.
+            // TestLoginClient answers whether the login succeeded; the branches below run only then.
             TestBoo = TestLoginClient(Http);
 
             if (TestBoo == true)
@@ -837,8 +836,7 @@ namespace CConfigTool
             TopMod.CodeMod.Plat_System.FrmLoginClient.FlexOpeMod.ApiUrl = Http;
 
             TopMod.CodeMod.Services.FrmLoginClientMod.PlatIni();
-            TopMod.CodeMod.Plat_System.FrmLoginClient.LoginRun();
-            return true;
+            return TopMod.CodeMod.Plat_System.FrmLoginClient.LoginRun();
         }
         #endregion
 

@@ -14,8 +14,15 @@ namespace CConfigTool
         public static bool IsWebFDChange;
         public static string ApiUrl;
 
+        /// <summary>
+        /// Appends a dated line with the title and message to a log beside the settings files: with
+        /// Mode true to Logs.txt, which every entry goes to; with false to ChangeLogs.txt, which
+        /// only the data-source switches write to.
+        /// </summary>
         public static void Public_Logs(string Title, string Msg, bool Mode)
         {
+            File.AppendAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, Mode ? "Logs.txt" : "ChangeLogs.txt"),
+                DateTime.Now.ToString("yyyy-MM-dd HH:mm:ss") + " " + Title + ": " + Msg + Environment.NewLine);
         }
 
         /// <summary>

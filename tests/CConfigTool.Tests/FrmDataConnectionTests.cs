@@ -196,6 +196,16 @@ namespace CConfigTool.Tests
         }
 
         [Fact]
+        public void Test_OnWebProtocol_WhenTheSignInFails_ShowsNothing()
+        {
+            Open(Web);
+            C<TextBox>("txt_ServerHttp").Text = "http://127.0.0.1:1/CloudCST";
+            InterClass.IsWebFDChange = true;
+
+            Assert.Empty(Click("btn_Test"));
+        }
+
+        [Fact]
         public void Cancel_ClosesTheForm()
         {
             Open(Web);
