@@ -128,6 +128,7 @@ namespace CConfigTool
                 // (ProductVersion) by position, and 版本, 产品名, 字符集 and CodemudSource by alias, so
                 // the column order and aliases must stay as they are.
                 Dt = frm.GetDataSet("SELECT SERVERPROPERTY('ServerName') as ServerName, SERVERPROPERTY('InstanceName') as InstanceName, @@LANGUAGE as 语言, DATABASEPROPERTYEX('" + tb3.Text.Replace("'", "''") + "', 'Collation') as 字符集, SERVERPROPERTY('ProductVersion') as 产品名, @@VERSION as 版本,CodemudSource=(SELECT CodemudSource FROM CodemoduleData)", "CodemoduleData");
+                frm.Dispose();
                 if (Dt.Rows.Count <= 0)
                 {
                     return;
@@ -193,8 +194,8 @@ namespace CConfigTool
                         return;
                     }
                 }
-                // The direct-address path closes here, so it never reaches SaveSetting or
-                // re-enables the login button.
+                SaveSetting();
+                TopMod.CodeMod.SuxClientControls.FrmLogin.btn_Login.Enabled = true;
                 this.Close();
                 return;
             }
@@ -490,20 +491,20 @@ namespace CConfigTool
                 int pos = 0;
                 int Valuebc = 0;
 
+                // Each part before a dot is at most three characters long, as in an IPv4 address.
                 while (true)
                 {
-                    Valuebc = 0;
                     pos = stringIP.IndexOf(".", Valuebc);
                     if (pos == -1)
                     {
                         break;
                     }
-                    HttpTemple = HttpTemple == null ? stringIP.ToString().Trim().Substring(0, pos) : HttpTemple + "." + stringIP.ToString().Trim().Substring(pos);
-                    Valuebc += pos;
+                    HttpTemple = stringIP.ToString().Trim().Substring(Valuebc, pos - Valuebc);
+                    Valuebc = pos + 1;
 
                     int CountLength = HttpTemple.ToString().Trim().Length;
 
-                    if (CountLength != 3)
+                    if (CountLength > 3)
                     {
                         return false;
                     }

@@ -173,6 +173,18 @@ namespace CConfigTool.Tests
             Assert.Equal("[Sys]\r\n" + Web, File.ReadAllText(InterClass.AccessSttType));
         }
 
+        // The dotted address passes CheckData: OK asks for the server's login; with no SQL Server here it stays open.
+        [Fact]
+        public void Ok_OnDirectProtocol_WithADottedAddress_AsksForTheServerLogin()
+        {
+            Open(Web);
+            C<RadioButton>("rb_protocol1").Checked = true;
+            C<MaskedTextBox>("txt_ServerIP").Text = "127.0.0.1";
+
+            Assert.Equal(new[] { "服务器 127.0.0.1" }, Click("btn_Ok"));
+            Assert.False(Frm.IsDisposed);
+        }
+
         [Fact]
         public void Test_WithEmptyMiddleDatabase_Warns()
         {
