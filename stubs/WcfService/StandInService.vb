@@ -1,4 +1,4 @@
-' Stand-in for the ERP's WCF service behind the client contracts of 002_SolviLixWcfSBLL
+' Stand-in for the ERP's WCF service behind the client contracts of SolviLixWcfSBLL
 ' (IAccountManager, ISALManager); that service is not in this project. It serves only the
 ' operations the WCF example calls, each through the business layer on the database:
 ' getAccountNewOrderCode, getAccountInfoCollection and insertAccount (BLL.ARP.GatherAccount),
