@@ -39,7 +39,6 @@ namespace CConfigTool
         #endregion
 
         private bool _ServerChangeBool;
-        private string _ServerIp;
 
         /// <summary>
         /// When SettingBool is true, the server address and authentication fields are disabled on
@@ -105,7 +104,7 @@ namespace CConfigTool
 
             if (this.rb_protocol1.Checked == true)
             {
-                string stringIP = txt_ServerIP.Text.ToString().Trim();
+                string stringIP = txt_ServerIP.Text.Trim();
 
                 //先检查是否已经加入了端口号
                 if (stringIP.Length >= stringIP.IndexOf(":") + 1)
@@ -122,7 +121,7 @@ namespace CConfigTool
                 SuxServerData.FrmLoginFig frm = new SuxServerData.FrmLoginFig(stringIP, tb3.Text);
                 System.Data.DataTable Dt = null;
                 frm.ShowDialog();
-                string IpTemple = FormatIp(txt_ServerIP.Text.ToString().Trim());
+                string formattedIp = FormatIp(txt_ServerIP.Text.Trim());
                 // Single quotes in the database name are doubled so that it stays inside the SQL
                 // string literal. Later code reads column 0 (ServerName) and column 4
                 // (ProductVersion) by position, and 版本, 产品名, 字符集 and CodemudSource by alias, so
@@ -145,7 +144,7 @@ namespace CConfigTool
                             {
                                 // ProductVersion (column 4) is passed as LoadAccount's Pwd
                                 // argument and ends up in Tb2.
-                                LoadAccount(IpTemple, Dt.Rows[0][0].ToString(), Dt.Rows[0][4].ToString());
+                                LoadAccount(formattedIp, Dt.Rows[0][0].ToString(), Dt.Rows[0][4].ToString());
                             }
 
                         }
@@ -201,7 +200,7 @@ namespace CConfigTool
             }
             if (this.rb_protocol2.Checked == true)
             {
-                string stringHttp = txt_ServerHttp.Text.ToString().Trim();
+                string stringHttp = txt_ServerHttp.Text.Trim();
                 if (stringHttp.Length > 0 && stringHttp.Substring(stringHttp.Length - 1, 1) != "/")
                 {
                     stringHttp += "/";
@@ -232,24 +231,24 @@ namespace CConfigTool
         {
             try
             {
-                bool VVbo = false;
+                bool sysKeyFound = false;
                 bool FDcheck = false;
                 string WebFD = null;
 
                 if (TopMod.CodeMod.AccessFile.AccessWrite.Contains("txt_ServerIP"))
                 {
                     TopMod.CodeMod.AccessFile.AccessWrite["txt_ServerIP"] = txt_ServerIP.Text;
-                    VVbo = true;
+                    sysKeyFound = true;
                 }
                 if (TopMod.CodeMod.AccessFile.AccessWrite.Contains("txt_ServerHttp"))
                 {
                     TopMod.CodeMod.AccessFile.AccessWrite["txt_ServerHttp"] = txt_ServerHttp.Text;
-                    VVbo = true;
+                    sysKeyFound = true;
                 }
                 if (TopMod.CodeMod.AccessFile.AccessWrite.Contains("tb3"))
                 {
                     TopMod.CodeMod.AccessFile.AccessWrite["tb3"] = tb3.Text;
-                    VVbo = true;
+                    sysKeyFound = true;
                 }
 
                 // Unlike the text fields, both protocol keys are added when missing, so the table
@@ -306,27 +305,27 @@ namespace CConfigTool
                 if (TopMod.CodeMod.AccessFile.AccessWrite.Contains("Tb1"))
                 {
                     TopMod.CodeMod.AccessFile.AccessWrite["Tb1"] = Tb1.Text;
-                    VVbo = true;
+                    sysKeyFound = true;
                 }
                 if (TopMod.CodeMod.AccessFile.AccessWrite.Contains("Tb2"))
                 {
                     TopMod.CodeMod.AccessFile.AccessWrite["Tb2"] = Tb2.Text;
-                    VVbo = true;
+                    sysKeyFound = true;
                 }
                 if (TopMod.CodeMod.AccessFile.AccessWrite.Contains("cb1"))
                 {
                     TopMod.CodeMod.AccessFile.AccessWrite["cb1"] = cb1.Text;
-                    VVbo = true;
+                    sysKeyFound = true;
                 }
                 if (TopMod.CodeMod.AccessFile.AccessWrite.Contains("cb2"))
                 {
                     TopMod.CodeMod.AccessFile.AccessWrite["cb2"] = cb2.Text;
-                    VVbo = true;
+                    sysKeyFound = true;
                 }
 
                 // The Sys section is written only if at least one text or combo key already
-                // existed. A change to the protocol keys alone does not set VVbo.
-                if (VVbo == true)
+                // existed. A change to the protocol keys alone does not set sysKeyFound.
+                if (sysKeyFound == true)
                 {
                     TopMod.CodeMod.IniDataAccess.IniWriteValue(InterClass.AccessSttType, "Sys", TopMod.CodeMod.BasFunction.GetValueType(TopMod.CodeMod.AccessFile.AccessWrite));
                 }
@@ -404,7 +403,6 @@ namespace CConfigTool
                     if (TopMod.CodeMod.AccessFile.AccessWrite.Contains("tb3"))
                         tb3.Text = TopMod.CodeMod.AccessFile.AccessWrite["tb3"].ToString();
                 }
-                fileUp = null;
             }
             catch 
             {
@@ -421,17 +419,15 @@ namespace CConfigTool
         {
             cb1.Text = Account;
             string tmpAccount = null;
-            string tmpName = null;
-            tmpName = ServerName;
 
             if (!cb1.Text.Trim().ToLower().StartsWith("sql"))
             {
-                tmpAccount = cb1.Text.ToString().Trim().ToUpper();
+                tmpAccount = cb1.Text.Trim().ToUpper();
                 cb1.Text = tmpAccount;
             }
             else
             {
-                tmpAccount = cb1.Text.ToString().Trim();
+                tmpAccount = cb1.Text.Trim();
             }
 
             if (tmpAccount != "SQLEXPRESS")
@@ -446,7 +442,7 @@ namespace CConfigTool
                 Tb2.ReadOnly = false;
                 Tb2.Text = "";
             }
-            cb1.Text = tmpName;
+            cb1.Text = ServerName;
             Tb2.Text = Pwd;
             tb3.Text = DataBase;
         }
@@ -485,24 +481,24 @@ namespace CConfigTool
 
             if (rb_protocol1.Checked == true)
             {
-                string stringIP = txt_ServerIP.Text.ToString().Trim();
+                string stringIP = txt_ServerIP.Text.Trim();
 
-                string HttpTemple = null;
+                string part = null;
                 int pos = 0;
-                int Valuebc = 0;
+                int start = 0;
 
                 // Each part before a dot is at most three characters long, as in an IPv4 address.
                 while (true)
                 {
-                    pos = stringIP.IndexOf(".", Valuebc);
+                    pos = stringIP.IndexOf(".", start);
                     if (pos == -1)
                     {
                         break;
                     }
-                    HttpTemple = stringIP.ToString().Trim().Substring(Valuebc, pos - Valuebc);
-                    Valuebc = pos + 1;
+                    part = stringIP.Substring(start, pos - start);
+                    start = pos + 1;
 
-                    int CountLength = HttpTemple.ToString().Trim().Length;
+                    int CountLength = part.Trim().Length;
 
                     if (CountLength > 3)
                     {
@@ -514,7 +510,7 @@ namespace CConfigTool
             }
             else if (rb_protocol2.Checked == true)
             {
-                string stringIP = txt_ServerHttp.Text.ToString().Trim();
+                string stringIP = txt_ServerHttp.Text.Trim();
                 if (cb2.Text == "")
                 {
                     if (stringIP != "")
@@ -579,8 +575,8 @@ namespace CConfigTool
         public static void IniDataConnection(string SQLServerName, string SQLDataBase, string SQLPW)
         {
 
-            TopMod.CodeMod.Object2007.SQLConterMod.ScreenNmae = SQLServerName;
-            TopMod.CodeMod.Object2007.SQLConterMod.DbNmae = SQLDataBase;
+            TopMod.CodeMod.Object2007.SQLConterMod.ServerName = SQLServerName;
+            TopMod.CodeMod.Object2007.SQLConterMod.DbName = SQLDataBase;
             TopMod.CodeMod.Object2007.SQLConterMod.PassWord = SQLPW;
 
 
@@ -596,17 +592,15 @@ namespace CConfigTool
 
         private bool TestDataConnection()
         {
-            string Account = null;
-            string Pwd = null;
             string stringIP = null;
 
             //中间库
-            Account = cb1.Text.ToString().Trim();
-            Pwd = Tb2.Text.ToString().Trim();
+            string Account = cb1.Text.Trim();
+            string Pwd = Tb2.Text.Trim();
 
             if (rb_protocol1.Checked == true)
             {
-                stringIP = txt_ServerIP.Text.ToString().Trim();
+                stringIP = txt_ServerIP.Text.Trim();
                 //先检查是否已经加入了端口号
                 if (stringIP.Length >= stringIP.IndexOf(":") + 1)
                 {
@@ -620,27 +614,17 @@ namespace CConfigTool
             }
             // On the web-service path stringIP stays null. FormatIp then catches the exception and
             // returns null.
-            string ST = FormatIp(stringIP);
+            string formattedIp = FormatIp(stringIP);
 
-
-            System.Data.DataTable Dt = null;
 
             SuxServerData.FrmLoginFig frm = new SuxServerData.FrmLoginFig(stringIP, Account, Pwd, tb3.Text);
-            string sql = null;
             string msg = null;
 
-            sql = " SELECT SERVERPROPERTY('ServerName') as ServerName, SERVERPROPERTY('InstanceName') as InstanceName, @@LANGUAGE as 语言, 	";
+            string sql = " SELECT SERVERPROPERTY('ServerName') as ServerName, SERVERPROPERTY('InstanceName') as InstanceName, @@LANGUAGE as 语言, 	";
             // Tests the same columns as the save query, but without CodemudSource.
             sql = sql + " DATABASEPROPERTYEX('" + tb3.Text.Replace("'", "''") + "', 'Collation') as 字符集, SERVERPROPERTY('ProductVersion') as 产品名,   @@VERSION as 版本";
 
-            if (frm.TestDS(sql, Account, Pwd, ref msg, ST))
-            {
-                return true;
-            }
-            else
-            {
-                return false;
-            }
+            return frm.TestDS(sql, Account, Pwd, ref msg, formattedIp);
         }
         #endregion
 
@@ -660,10 +644,8 @@ namespace CConfigTool
                 if (e.KeyCode == Keys.Back)
                 {
                     //处理代码；如果有点后面没有内容
-                    string RtContent = null;
-                    // The returned value is not used. Only FormatIp's write-back to the text box
-                    // has an effect.
-                    RtContent = FormatIp(txt_ServerIP.Text);
+                    // Only FormatIp's write-back to the text box has an effect.
+                    FormatIp(txt_ServerIP.Text);
 
 
                 }
@@ -724,9 +706,9 @@ namespace CConfigTool
 
             if (rb_protocol2.Checked == true)
             {
-                string stringHttp = txt_ServerHttp.Text.ToString().Trim();
+                string stringHttp = txt_ServerHttp.Text.Trim();
                 // An empty URL ends the test silently, with no message.
-                if(string.IsNullOrEmpty(stringHttp) || stringHttp.Length - 1 < 0)
+                if(string.IsNullOrEmpty(stringHttp))
                 {
                     return;
                 }
@@ -741,9 +723,9 @@ namespace CConfigTool
                 string Ssql = "  SELECT STIsRight FROM STICache";
 
                 // If the cache reports true, the test stops before any login attempt.
-                object MyReturm = InterClass.ExecuteScalar("中间库", Ssql, null, CommandType.Text);
+                object cacheValue = InterClass.ExecuteScalar("中间库", Ssql, null, CommandType.Text);
 
-                if (Convert.ToBoolean(MyReturm) == true)
+                if (Convert.ToBoolean(cacheValue) == true)
                 {
                     MessageBox.Show("已安装CloudWeb+服务，无需使用REST。");
                     return;
@@ -760,7 +742,7 @@ namespace CConfigTool
             }
             if (rb_protocol1.Checked == true)
             {
-                string stringIP = txt_ServerIP.Text.ToString().Trim();
+                string stringIP = txt_ServerIP.Text.Trim();
 
                 //先检查是否已经加入了端口号
                 if (stringIP.Length >= stringIP.IndexOf(":") + 1)
@@ -777,11 +759,9 @@ namespace CConfigTool
             }
 
             //test 登录
-            bool TestBoo = default(bool);
-            string MACheck = null;
             // The public key is refreshed only when a MAC value exists. It uses ApiUrl as it
             // stands before TestLoginClient replaces it with the new address.
-            MACheck = TopMod.CodeMod.SuxClientControls.FrmLogin.pubKeyMacValue;
+            string MACheck = TopMod.CodeMod.SuxClientControls.FrmLogin.pubKeyMacValue;
             if (string.IsNullOrEmpty(MACheck) == false)
             {
                 TopMod.CodeMod.Services.FrmLoginClientMod.GetNewPublicKeyStr(TopMod.CodeMod.Plat_System.FrmLoginClient.FlexOpeMod.ApiUrl);
@@ -789,9 +769,9 @@ namespace CConfigTool
             
 
             // TestLoginClient answers whether the login succeeded; the branches below run only then.
-            TestBoo = TestLoginClient(Http);
+            bool loginOk = TestLoginClient(Http);
 
-            if (TestBoo == true)
+            if (loginOk == true)
             {
                
                 if (rb_protocol2.Checked == true)
@@ -800,7 +780,7 @@ namespace CConfigTool
                     // cleared by any edit to cb2 or Tb1.
                     if (InterClass.IsWebFDChange == true)
                     {
-                        MessageBox.Show("服务器“" + txt_ServerHttp.Text.ToString().Trim() + "” 连接成功");
+                        MessageBox.Show("服务器“" + txt_ServerHttp.Text.Trim() + "” 连接成功");
                     }
                     else
                     {
@@ -834,7 +814,6 @@ namespace CConfigTool
 
             TopMod.CodeMod.Plat_System.FrmLoginClient.FlexOpeMod.ApiUrl = Http;
             InterClass.ApiUrl = Http;
-            TopMod.CodeMod.Plat_System.FrmLoginClient.FlexOpeMod.ApiUrl = Http;
 
             TopMod.CodeMod.Services.FrmLoginClientMod.PlatIni();
             return TopMod.CodeMod.Plat_System.FrmLoginClient.LoginRun();

@@ -11,8 +11,8 @@ namespace SuxClass
         public static void ConnectSql_SuxServer()
         {
             SqlConnectionStringBuilder Sb = new SqlConnectionStringBuilder();
-            Sb.DataSource = SQLConterMod.ScreenNmae;
-            Sb.InitialCatalog = SQLConterMod.DbNmae;
+            Sb.DataSource = SQLConterMod.ServerName;
+            Sb.InitialCatalog = SQLConterMod.DbName;
             Sb.UserID = "sa";
             Sb.Password = SQLConterMod.PassWord;
             SqlConn = new SqlConnection(Sb.ConnectionString);

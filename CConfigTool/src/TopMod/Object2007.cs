@@ -2,8 +2,8 @@ namespace TopMod.CodeMod.Object2007
 {
     public static class SQLConterMod
     {
-        public static string ScreenNmae;
-        public static string DbNmae;
+        public static string ServerName;
+        public static string DbName;
         public static string PassWord;
     }
 }
