@@ -60,20 +60,19 @@ Public Class INVCS
     Public Function BuildAdjustOrder(ByVal OrderSort As String, ByVal OrderCode As String, ByRef ReErr As String) As Boolean
         ' Quotes are doubled so the values stay inside the SQL string literals.
         Dim Dt As DataTable = getReportDtab("cCS01='" & Replace(OrderSort, "'", "''") & "' and cCS03='" & Replace(OrderCode, "'", "''") & "'")
-        Dim OrderCodeasutosum As String = ""
+        Dim NewOrderCode As String = ""
         If Dt.Rows.Count > 0 Then
             ' The code is numbered by the sheet date dCS06, not by today's date.
-            OrderCodeasutosum = getNewOrderCode("AJ", Convert.ToDateTime(Dt.Rows(0).Item("dCS06")))
+            NewOrderCode = getNewOrderCode("AJ", Convert.ToDateTime(Dt.Rows(0).Item("dCS06")))
         Else
-            ' When no rows match, no code is generated. Nothing converts to False for a Boolean
-            ' result.
-            Return Nothing
+            ' When no rows match, no code is generated.
+            Return False
         End If
         Dim Minfo As New INVAJInfo()
         Dim cl As New INVAJInfoCollection()
         With Minfo
             .cAJ01 = "AJ"
-            .cAJ02 = OrderCodeasutosum
+            .cAJ02 = NewOrderCode
             ' cAJ03 and cAJ04 hold the source sheet's sort and code, which link the adjustment
             ' back to the sheet.
             .cAJ04 = OrderCode
@@ -100,7 +99,7 @@ Public Class INVCS
         cl.Add(Minfo)
         Dim INVAJ As DAL.INV.Bill.IINVAJ = Global.DAL.INV.Bill.INVAJ.Create()
 
-        Dim Itim_IsSuccess As ExecResultDetails
+        Dim Item_IsSuccess As ExecResultDetails
         Dim IsSuccess As ExecResult
         IsSuccess = INVAJ.Insert(cl(0), ReErr)
         If dal.InsertResult(IsSuccess).Type = ExecResultType.SucceedType Then
@@ -110,9 +109,9 @@ Public Class INVCS
                 cl(0).cGoodsCode = Convert.ToString(Mrow("cGoodsCode"))
                 cl(0).cStockCode = Convert.ToString(Mrow("cStockCode"))
                 cl(0).iQty = Convert.ToDecimal(Mrow("iQty"))
-                Itim_IsSuccess = dal.InsertResult(INVAJ.Insert(cl(0), ReErr))
-                If Itim_IsSuccess.Type <> ExecResultType.SucceedType Then
-                    ReErr = "单据编号：" & OrderCodeasutosum & "生成失败！"
+                Item_IsSuccess = dal.InsertResult(INVAJ.Insert(cl(0), ReErr))
+                If Item_IsSuccess.Type <> ExecResultType.SucceedType Then
+                    ReErr = "单据编号：" & NewOrderCode & "生成失败！"
                     Return False
                 End If
             Next

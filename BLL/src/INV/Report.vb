@@ -58,35 +58,35 @@ Namespace INV
         Public Function getstocksubsidiaryReportDtab(ByVal Filter As String, _
                                                      ByVal PrintCostBool As Boolean, _
                                                      ByVal PrintZeroBool As Boolean, _
-                                                     ByVal PintJYBool As Boolean) As DataTable
+                                                     ByVal PrintJYBool As Boolean) As DataTable
             ' The three flags are passed by position, so keep their order in step with the data
             ' layer signature.
             Return DReport.Create.getstocksubsidiaryReportDtab(Filter, _
                                                                 PrintCostBool, _
                                                                 PrintZeroBool, _
-                                                                PintJYBool)
+                                                                PrintJYBool)
         End Function
 
         '库存统计表
         Public Function getINVtabDtab(ByVal Filter As String, _
-                                      ByVal PringType As String, _
+                                      ByVal PrintType As String, _
                                       ByVal StartDate As String, _
                                       ByVal EndDate As String, _
                                       ByVal PrintDetails As Boolean, _
                                       ByVal PrintPrice As Boolean, _
                                       ByVal SALBool As Boolean, _
-                                      ByVal PrintZreo As Boolean) As DataTable
+                                      ByVal PrintZero As Boolean) As DataTable
             ' StartDate and EndDate are strings and go through unparsed, so their format is
             ' whatever the data layer reads. All eight arguments are positional, so keep the order
             ' of the Boolean flags exact.
             Return DReport.Create.getINVtabDtab(Filter, _
-                                                PringType, _
+                                                PrintType, _
                                                 StartDate, _
                                                 EndDate, _
                                                 PrintDetails, _
                                                 PrintPrice, _
                                                 SALBool, _
-                                                PrintZreo)
+                                                PrintZero)
         End Function
 
         Public Function getStockPrimnessReportDtab(ByVal Filter As String, _

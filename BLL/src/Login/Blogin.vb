@@ -22,8 +22,6 @@ Namespace Login
             Return Dlogin.Create.getds()
         End Function
 
-        Dim iReserved As Integer
-
 #Region "验证管理"
         ''' <summary>
         ''' 验证管理

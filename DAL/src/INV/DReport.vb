@@ -108,27 +108,27 @@ Namespace INV
         End Function
 
         ''' <summary>
-        ''' The movement lines with the balance after each; PintJYBool adds a 结余 row for each goods
+        ''' The movement lines with the balance after each; PrintJYBool adds a 结余 row for each goods
         ''' and stock, PrintCostBool the price and amount, PrintZeroBool the goods and stocks whose
         ''' last balance is 0.
         ''' </summary>
-        Public Function getstocksubsidiaryReportDtab(ByVal Filter As String, ByVal PrintCostBool As Boolean, ByVal PrintZeroBool As Boolean, ByVal PintJYBool As Boolean) As DataTable
+        Public Function getstocksubsidiaryReportDtab(ByVal Filter As String, ByVal PrintCostBool As Boolean, ByVal PrintZeroBool As Boolean, ByVal PrintJYBool As Boolean) As DataTable
             Return DbHelper.Query(WithBase() & Lines & ", f as (select * from l where cKind<>'' and " & Cond(Filter) & ")" &
                 ", j as (select " & Pair & ", max(dDate), '结余'::text, '', '', sum(iIn), sum(iOut), null::numeric, sum(iMoney), (array_agg(iBalance order by iRow desc))[1] as iBalance, max(iRow)+1 from f group by " & Pair & ")" &
                 " select " & Pair & ", dDate, cKind, cOrderSort, cOrderCode, iIn, iOut" & Columns("iPrice, iMoney", PrintCostBool) & ", iBalance from (select * from f" &
-                If(PintJYBool, " union all select * from j", "") & ") t where " & If(PrintZeroBool, "true", "(" & Pair & ") in (select " & Pair & " from j where iBalance<>0)") &
+                If(PrintJYBool, " union all select * from j", "") & ") t where " & If(PrintZeroBool, "true", "(" & Pair & ") in (select " & Pair & " from j where iBalance<>0)") &
                 " order by " & Pair & ", iRow")
         End Function
 
         ''' <summary>
         ''' The opening (iBeginNum), in, out and closing (iEndNum) quantities of StartDate to EndDate,
-        ''' a row for each value of the column PringType names (cGoodsCode when ""), with PrintDetails
-        ''' one for each goods and stock; PrintZreo keeps the rows that are all 0. SALBool would add the
+        ''' a row for each value of the column PrintType names (cGoodsCode when ""), with PrintDetails
+        ''' one for each goods and stock; PrintZero keeps the rows that are all 0. SALBool would add the
         ''' sales issues, which no stock table here holds.
         ''' </summary>
-        Public Function getINVtabDtab(ByVal Filter As String, ByVal PringType As String, ByVal StartDate As String, ByVal EndDate As String, ByVal PrintDetails As Boolean,
-                                      ByVal PrintPrice As Boolean, ByVal SALBool As Boolean, ByVal PrintZreo As Boolean) As DataTable
-            Dim Group As String = If(PrintDetails, Pair, If(PringType = "", "cGoodsCode", PringType))
+        Public Function getINVtabDtab(ByVal Filter As String, ByVal PrintType As String, ByVal StartDate As String, ByVal EndDate As String, ByVal PrintDetails As Boolean,
+                                      ByVal PrintPrice As Boolean, ByVal SALBool As Boolean, ByVal PrintZero As Boolean) As DataTable
+            Dim Group As String = If(PrintDetails, Pair, If(PrintType = "", "cGoodsCode", PrintType))
             Const Counted As String = "dDate between @p0::date and @p1::date"
             Return DbHelper.Query(WithBase() & ", p as (select " & Pair & ", sum(iCur) - sum(case when dDate >= @p0::date then iQty else 0 end) as iBeginNum" &
                 ", sum(case when iQty>0 and " & Counted & " then iQty else 0 end) as iInNum, sum(case when iQty<0 and " & Counted & " then -iQty else 0 end) as iOutNum" &
@@ -136,7 +136,7 @@ Namespace INV
                 ", sum(case when iQty<0 and " & Counted & " then -iAmt else 0 end) as iOutMoney from u where " & Cond(Filter) & " group by " & Pair & ")" &
                 " select " & Group & ", sum(iBeginNum) as iBeginNum, sum(iInNum) as iInNum, sum(iOutNum) as iOutNum, sum(iEndNum) as iEndNum" &
                 Columns("sum(iBeginNum*coalesce(iCost,0)) as iBeginMoney, sum(iInMoney) as iInMoney, sum(iOutMoney) as iOutMoney, sum(iEndNum*coalesce(iCost,0)) as iEndMoney", PrintPrice) &
-                " from p left join c using (cGoodsCode) group by " & Group & If(PrintZreo, "", " having sum(abs(iBeginNum)+iInNum+iOutNum+abs(iEndNum))<>0") & " order by " & Group,
+                " from p left join c using (cGoodsCode) group by " & Group & If(PrintZero, "", " having sum(abs(iBeginNum)+iInNum+iOutNum+abs(iEndNum))<>0") & " order by " & Group,
                 StartDate, EndDate)
         End Function
 

@@ -46,7 +46,7 @@ Public Class GatherAccountInfo
         Return Bool
     End Function
     Public Function delete(ByVal Code As String, ByVal Code1 As String, ByRef ReErr As String) As Boolean
-        Dim Bool As Boolean = SqlComClass.ARP_delete(Code, Code1, 4, ReErr)
+        Dim Bool As Boolean = SqlComClass.ARP_delete(Code, Code1, OrderCheckType.撤消审核, ReErr)
         If Bool = True Then
             '加入日志档
             Dim FieldValue As String = "OrderSort = " & Code & ",OrderCode = " & Code1
@@ -55,10 +55,7 @@ Public Class GatherAccountInfo
         Return Bool
     End Function
     Public Function getNewOrderCode(ByVal Sort As String, Optional ByVal D As Date = Nothing) As String
-        Dim BillSort As String = Sort
-        Dim Code As String = BillSort & "-" & Now.ToString("yyyyMM") & "-0001"
-        Code = SqlComClass.ARP_getNewOrderCode(BillSort, D, 4)
-        Return Code
+        Return SqlComClass.ARP_getNewOrderCode(Sort, D, 4)
     End Function
     Public Function getDSInfoCollection(Optional ByVal Filter As String = "") As ObjectCollection(Of Model.ARP.GatherAccount.GatherAccountDetailsInfo)
         Dim dao As DAL.ARP.GatherAccount.GatherAccountDetailsInfo = DAL.ARP.GatherAccount.GatherAccountDetailsInfo.Create()

@@ -16,7 +16,7 @@ Public Class BuyerInfo
     Public Function insert(ByVal os As Model.CDM.Buyer.BuyerInfo, ByRef ReErr As String) As Boolean
         Dim BuyerCodeLen As Integer = UserInfoUtil.GetBuyerCodeLen ''BuyerCodeLen是基础设置中的（客户代号长度）里面的值
         If BuyerCodeLen = 0 Then BuyerCodeLen = 3
-        Dim Bool As Boolean = SqlComClass.BLL_Insert(os, "GetIBuyer", BuyerCodeLen, 6, "", "BuyerCode", "", ReErr)
+        Dim Bool As Boolean = SqlComClass.BLL_Insert(os, "GetIBuyer", BuyerCodeLen, SqlComClass.InsertTable.CDM_WHBuyer, "", "BuyerCode", "", ReErr)
         If Bool = True Then
             '加入日志档
             Dim FieldValue As String = "BuyerCode = " & os.BuyerCode & ",BuyerName = " & os.BuyerName
@@ -26,7 +26,7 @@ Public Class BuyerInfo
         Return Bool
     End Function
     Public Function delete(ByVal BuyerCode As String, ByRef ReErr As String) As Boolean
-        Dim Bool As Boolean = SqlComClass.BLL_Delete(BuyerCode, 4, "", "", ReErr)
+        Dim Bool As Boolean = SqlComClass.BLL_Delete(BuyerCode, SqlComClass.DeleteTable.CDM_WHBuyer, "", "", ReErr)
         If Bool = True Then
             '加入日志档
             Dim FieldValue As String = "BuyerCode = " & BuyerCode

@@ -89,11 +89,11 @@ Public Class PurchaseInfo
     End Function
 
     ''' <summary>
-    ''' The Integer result is always 0, because Nothing converts to zero for a value type.
+    ''' The Integer result is always 0.
     ''' </summary>
     Public Function EndPUROrder(ByVal Sort As String, ByVal Code As String, ByVal iIndex1 As String, ByVal iIndex2 As String, ByRef ReErr As String) As Integer
 
-        Return Nothing
+        Return 0
     End Function
    
 End Class
