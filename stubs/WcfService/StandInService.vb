@@ -40,12 +40,12 @@ Public Class StandInService
     End Function
 
     Public Function BuildGetAccount(ByVal Sort As String, ByVal Code As String, ByRef NewCode As String, ByVal CheckBool As Boolean, ByRef ReErr As String) As Boolean Implements ISALManager.BuildGetAccount
-        Dim Job As BLL.ARP.GatherAccount.GatherAccountInfo = BLL.ARP.GatherAccount.GatherAccountInfo.Create()
-        NewCode = Job.getNewOrderCode(ReceiptSort)
+        Dim Receipts As BLL.ARP.GatherAccount.GatherAccountInfo = BLL.ARP.GatherAccount.GatherAccountInfo.Create()
+        NewCode = Receipts.getNewOrderCode(ReceiptSort)
         Dim Info As New GatherAccountInfo With {.OrderSort = ReceiptSort, .OrderCode = NewCode, .OrderDate = Today}
         Info.LCs.Add(New ARPLCInfo With {.OrderSort = Sort, .OrderCode = Code})
-        If Not Job.insert(Info, ReErr) Then Return False
-        Return Not CheckBool OrElse Job.UpdateCheckSalState(ReceiptSort, NewCode, "", "", Today.ToString("yyyy-MM-dd"), "", ReErr)
+        If Not Receipts.insert(Info, ReErr) Then Return False
+        Return Not CheckBool OrElse Receipts.UpdateCheckSalState(ReceiptSort, NewCode, "", "", Today.ToString("yyyy-MM-dd"), "", ReErr)
     End Function
 #End Region
 

@@ -7,7 +7,7 @@ Public Class SharedCoreTests
     End Sub
 
     <Fact>
-    Public Sub GivenSqlRunsThroughTheBusinessLayer()
+    Public Sub ReportSqlOfTheBusinessLayerRunsOnTheSchema()
         Dim Dtab As DataTable = BLL.CDM.Buyer.BuyerInfo.Create().getReportDtab(" and BuyerCode='nobody'")
         Assert.Equal(0, Dtab.Rows.Count)
     End Sub
