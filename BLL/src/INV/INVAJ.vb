@@ -96,9 +96,6 @@ Public Class INVAJ
 
 #Region "单据打印"
     Public Function getReportDSet(ByVal OrderSort As String, ByVal OrderCode As String) As DataSet
-        ' This local dal hides the shared field, so a new data-layer object is created on every
-        ' call.
-        Dim dal As DAL.INV.Bill.IINVAJ = Global.DAL.INV.Bill.INVAJ.Create()
         Return dal.getReportDSet(OrderSort, OrderCode)
     End Function
 

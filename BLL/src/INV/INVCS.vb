@@ -137,9 +137,6 @@ Public Class INVCS
     End Function
 #Region "单据打印"
     Public Function getReportDSet(ByVal OrderSort As String, ByVal OrderCode As String) As DataSet
-        ' This local dal hides the shared field, so a new data-layer object is created on every
-        ' call.
-        Dim dal As DAL.INV.Bill.IINVCS = Global.DAL.INV.Bill.INVCS.Create()
         Return dal.getReportDSet(OrderSort, OrderCode)
     End Function
 

@@ -79,9 +79,6 @@ Public Class INVPA
     End Function
 #Region "单据打印"
     Public Function getReportDSet(ByVal OrderSort As String, ByVal OrderCode As String) As DataSet
-        ' This local dal hides the shared field, so a new data-layer object is created on every
-        ' call.
-        Dim dal As DAL.INV.Bill.IINVPA = Global.DAL.INV.Bill.INVPA.Create()
         Return dal.getReportDSet(OrderSort, OrderCode)
     End Function
 
